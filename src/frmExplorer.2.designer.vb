@@ -1,0 +1,55 @@
+Partial Class frmExplorer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents tvReportServer As System.Windows.Forms.TreeView
+    Friend WithEvents DateiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportServerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HinzufügenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LöschenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BeendenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ilReportServer As System.Windows.Forms.ImageList
+    Friend WithEvents SymboleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmsListView As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents lvAnsicht As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvSymbole As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvListe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvDetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lvLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvUmbenennen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvVerschieben As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvKopieren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lvOffline As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvAdobePDF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvExcel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvTIFF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvHTML3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvHTML4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lvEigenschaften As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvCSV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvXML As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sfExport As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents lvWebArchiv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvHTMLOWC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lvNeu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvOrdner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsTreeView As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tvLoeschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tvUmbenennen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tvVerschieben As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tvKopieren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tvNeu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tvOrdner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lvDatasource As System.Windows.Forms.ToolStripMenuItem
+End Class
