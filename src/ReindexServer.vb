@@ -157,7 +157,8 @@ Public Class ReindexServer
                     Connection.Open()
                     cmd.ExecuteNonQuery()
 
-                    cmd.CommandText = "DELETE FROM Fields WHERE ReportGUID = @ReportGUID"
+                    cmd.CommandText = "DELETE FROM Fields WHERE ReportID = @ReportID"
+                    cmd.Parameters.Add(New SqlCeParameter("@ReportID", ReportID))
                     cmd.ExecuteNonQuery()
 
                     Connection.Close()

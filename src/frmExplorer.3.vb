@@ -439,8 +439,8 @@ Partial Public Class frmExplorer
             Dim objAddRS As New frmAddRS
             objAddRS.StartPosition = StartPosition
 
-            If frmAddRS.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                RS.Add(frmAddRS.ReportServer)
+            If objAddRS.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                RS.Add(objAddRS.ReportServer)
                 UpdateTV()
 
                 ' Only the newly added server is indexed, and only when the indexer is idle; if it
@@ -587,7 +587,7 @@ Partial Public Class frmExplorer
                     Case ExportEnum.MHTML
                         sfExport.Filter = "Web-Archive (*.mhtml)|.mhtml"
                         strEncoding = "MHTML"
-                    Case ExportEnum.HTML32
+                    Case ExportEnum.HTML3
                         sfExport.Filter = "HTML 3.2 (*.html)|.html"
                         strEncoding = "HTML3.2"
                     Case ExportEnum.HTML4

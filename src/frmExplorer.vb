@@ -105,11 +105,7 @@ Partial Public Class frmExplorer
     ''' </summary>
     Private _ConnectionString As String = "Data Source=" & _DatabasePath & ";Persist Security Info=False;"
 
-    ''' <summary>
-    ''' Only declared here, so it is Nothing until an instance is assigned. Any use before that
-    ''' throws a NullReferenceException.
-    ''' </summary>
-    Private Connection As SqlCeConnection
+    Private Connection As New SqlCeConnection(_ConnectionString)
     Private ReIndex As ReindexServer
 
     ''' <summary>

@@ -548,8 +548,12 @@ Public Class frmProperties
             ' Clearing the name keeps the previous export's file name from being offered again.
             sfExport.FileName = ""
             If sfExport.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Dim RenderService As New ReportExecution.ReportExecutionService
+                RenderService.Url = RS.URL.Replace("ReportService2005.asmx", "ReportExecution2005.asmx")
+                RenderService.Credentials = RS.ws.Credentials
+                RenderService.LoadReport(CI.Path, HistoryID)
+                Result = RenderService.Render(RenderFormat, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                 ' Write the result into the file
-                Result = Nothing
                 Stream = System.IO.File.OpenWrite(sfExport.FileName)
                 Stream.Write(Result, 0, Result.Length)
                 Stream.Close()
