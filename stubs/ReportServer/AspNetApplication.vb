@@ -79,7 +79,7 @@ Namespace ReportServerStandIn
         Public ReadOnly Output As New MemoryStream
 
         Public Sub New(ByVal request As AspNetRequest)
-            MyBase.New(HttpRuntime.AppDomainAppVirtualPath, HttpRuntime.AppDomainAppPath, request.Path.Substring(request.Path.LastIndexOf("/"c) + 1), request.Query, TextWriter.Null)
+            MyBase.New(request.Path.Substring(request.Path.LastIndexOf("/"c) + 1), request.Query, TextWriter.Null)
             _Request = request
         End Sub
 
@@ -186,6 +186,11 @@ Namespace ReportServerStandIn
         End Sub
 
         Public Overrides Sub EndOfRequest()
+            Finished.Set()
+        End Sub
+
+        ' ASP.NET ends a request that failed before its handler ran this way.
+        Public Overrides Sub CloseConnection()
             Finished.Set()
         End Sub
 

@@ -48,6 +48,8 @@ Namespace ReportServerStandIn
             Directory.CreateDirectory(Path.Combine(h._Site, "bin"))
             File.WriteAllText(Path.Combine(h._Site, "ReportService2005.asmx"), "<%@ WebService Class=""ReportServerStandIn.ReportingService2005"" %>")
             File.WriteAllText(Path.Combine(h._Site, "ReportExecution2005.asmx"), "<%@ WebService Class=""ReportServerStandIn.ReportExecutionService"" %>")
+            ' Faults carry the message alone, without the server's stack trace.
+            File.WriteAllText(Path.Combine(h._Site, "web.config"), "<configuration><system.web><customErrors mode=""On"" /></system.web></configuration>")
             ' ASP.NET finds the service classes in a .dll in bin/; the new application domain
             ' loads this assembly from there too.
             For Each a As Reflection.Assembly In {GetType(ReportingService2005).Assembly, GetType(ReportServerHost).Assembly}
@@ -101,7 +103,7 @@ Namespace ReportServerStandIn
                 Dim reply As AspNetReply
                 If endpoint IsNot Nothing Then
                     reply = _App.Process(ToRequest(ctx.Request, endpoint, query))
-                ElseIf (String.Equals(path, "/ReportServer", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(path, "/ReportServer/", StringComparison.OrdinalIgnoreCase)) AndAlso query.StartsWith("/") Then
+                ElseIf (String.Equals(path, "/ReportServer", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(path, "/ReportServer/", StringComparison.OrdinalIgnoreCase)) AndAlso query <> "" Then
                     reply = _App.UrlAccess(query)
                 Else
                     reply = New AspNetReply
@@ -122,11 +124,12 @@ Namespace ReportServerStandIn
                 Next
                 res.ContentLength64 = reply.Body.Length
                 res.OutputStream.Write(reply.Body, 0, reply.Body.Length)
+                res.Close()
             Catch ex As Exception
+                ' Also when the client has gone; an exception left on a pool thread would end the process.
                 Console.Error.WriteLine(ex.ToString())
-                res.StatusCode = 500
+                res.Abort()
             End Try
-            res.Close()
         End Sub
 
         Private Shared Function ToRequest(ByVal req As HttpListenerRequest, ByVal path As String, ByVal query As String) As AspNetRequest

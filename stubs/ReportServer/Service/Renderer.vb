@@ -168,13 +168,14 @@ Namespace ReportServerStandIn
         End Function
 
         ''' <summary>
-        ''' A page-sized TIFF image with the same lines as the PDF.
+        ''' A TIFF image with the same lines as the PDF, as high as they need.
         ''' </summary>
         Private Shared Function Tiff(ByVal name As String, ByVal boxes As List(Of String())) As Byte()
-            Using bmp As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(bmp), font As New Font(FontFamily.GenericSansSerif, 12)
+            Dim lines As String() = {name}.Concat(boxes.Select(Function(b) b(1))).ToArray()
+            Using bmp As New Bitmap(600, 80 + lines.Length * 22), g As Graphics = Graphics.FromImage(bmp), font As New Font(FontFamily.GenericSansSerif, 12)
                 g.Clear(Color.White)
                 Dim y As Single = 40
-                For Each line As String In {name}.Concat(boxes.Select(Function(b) b(1)))
+                For Each line As String In lines
                     g.DrawString(line, font, Brushes.Black, 40, y)
                     y += 22
                 Next

@@ -1,0 +1,489 @@
+Imports System.Threading
+Imports RSToolKit.ReportService
+
+''' <summary>
+''' One test for each job of shared/JOBS.md, driven through frmExplorer's own handlers with server A registered the
+''' way its user does it. Each test works in a folder of its own on the stand-in server.
+''' </summary>
+Public Class ExplorerTests
+    Inherits Fixtures
+
+    Private ReadOnly A As ReportServer = Servers.A
+
+    <Fact>
+    Public Sub Job01_Start_shows_splash_then_asks_for_a_first_server_centred_on_screen()
+        Using s As New frmSplash
+            s.Show()
+            Assert.Matches("^Version \d+\.\d\d$", F_(s, "Version").Text)
+            Assert.NotEqual("Copyright", F_(s, "Copyright").Text)
+        End Using
+        Dim e As frmExplorer = Track(New frmExplorer)
+        Dim position As FormStartPosition
+        Using d As New Dialogs
+            d.On("frmAddRS", Sub(f)
+                                 position = f.StartPosition
+                                 AddRS(Servers.UrlA)(f)
+                             End Sub)
+            e.Show()
+            d.Verify()
+        End Using
+        Assert.Equal(FormStartPosition.CenterScreen, position)
+        Assert.Equal(Servers.UrlA & "/", Tree(e).Nodes.Cast(Of TreeNode).Single().Text)
+    End Sub
+
+    <Fact>
+    Public Sub Job02_Register_server_with_user_and_password_shows_its_folders_and_indexes_it()
+        Dim root As String = Servers.Folder(Servers.B)
+        Servers.Report(Servers.B, root, "Reg")
+        Dim e As frmExplorer = Explorer()
+        Using d As New Dialogs
+            d.On("frmAddRS", AddRS(Servers.UrlB, "alice", "secret"))
+            Click(e, "ToolStripButton2_Click")
+            d.Verify()
+        End Using
+        Settle(e)
+        Dim node As TreeNode = Tree(e).Nodes(1)
+        Dim rs As ReportServer = node.Tag
+        Assert.Equal(Servers.UrlB & "/", node.Text)
+        Assert.Single(node.Nodes.Find(root, False))
+        Assert.Equal("alice", CType(rs.ws.Credentials, Net.NetworkCredential).UserName)
+        Assert.Equal(1, Servers.Db("SELECT * FROM Reports r JOIN ReportServer s ON s.ServerID = r.ServerID WHERE s.URL = @p0 AND r.Path = @p1", rs.URL, root & "/Reg").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Job03_Remove_selected_server()
+        Dim e As frmExplorer = Explorer()
+        Tree(e).SelectedNode = Tree(e).Nodes(0)
+        Click(e, "LöschenToolStripMenuItem_Click")
+        Assert.Empty(Tree(e).Nodes)
+        Assert.Empty(CType(F_(e, "RS"), ArrayList))
+    End Sub
+
+    <Fact>
+    Public Sub Job04_Browse_fills_list_and_address_and_opens_folders()
+        Dim root As String = Servers.Folder(A)
+        Dim inner As String = Servers.Folder(A, root, "Sub")
+        Servers.Report(A, root, "Visible")
+        Servers.Report(A, root, "Secret")
+        A.ws.SetProperties(root & "/Secret", {New [Property] With {.Name = "Hidden", .Value = "True"}})
+        Servers.Report(A, inner, "Inner")
+        Dim e As frmExplorer = Explorer()
+
+        Open(e, root)
+        Dim items As Dictionary(Of String, ListViewItem) = List(e).Items.Cast(Of ListViewItem).ToDictionary(Function(i) i.Text)
+        Assert.Equal({"Secret", "Sub", "Visible"}, Names(List(e)))
+        Assert.Equal("Report", items("Visible").SubItems(1).Text)
+        Assert.EndsWith(" KB", items("Visible").SubItems(2).Text)
+        Assert.Equal("Folder", items("Sub").SubItems(1).Text)
+        Assert.Equal(Drawing.Color.Red, items("Secret").ForeColor)
+        Assert.NotEqual(Drawing.Color.Red, items("Visible").ForeColor)
+        Assert.Equal(Servers.UrlA.Replace("ReportServer", "Reports") & root, F_(e, "txtCurrentPath").Text)
+
+        [Select](e, "Sub")
+        Invoke(e, "lvReports_MouseDoubleClick", Nothing, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        Assert.Equal(inner, Tree(e).SelectedNode.Name)
+        Assert.Equal({"Inner"}, Names(List(e)))
+
+        Click(e, "ListeToolStripMenuItem_Click")
+        Assert.Equal(View.List, List(e).View)
+        Assert.True(F_(e, "lvListe").Checked)
+    End Sub
+
+    <Fact>
+    Public Sub Job05_New_folder_in_selected_folder()
+        Dim root As String = Servers.Folder(A)
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        Dim shown As String = Nothing
+        Using d As New Dialogs
+            d.On("frmNewFolder", Sub(f)
+                                     shown = F_(f, "txtPfad").Text
+                                     F_(f, "txtOrdner").Text = "Neu"
+                                     F_(f, "btnOK").PerformClick()
+                                 End Sub)
+            Click(e, "OrdnerToolStripMenuItem1_Click")
+            d.Verify()
+        End Using
+        Assert.Equal(root, shown)
+        Assert.Equal(ItemTypeEnum.Folder, Servers.Item(A, root & "/Neu").Type)
+        Assert.Single(Tree(e).Nodes.Find(root & "/Neu", True))
+    End Sub
+
+    <Fact>
+    Public Sub Job06_New_data_source_in_current_folder()
+        Dim root As String = Servers.Folder(A)
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        Using d As New Dialogs
+            d.On("frmDataSource", Sub(f)
+                                      F_(f, "txtName").Text = "Shop"
+                                      F_(f, "txtConnectionString").Text = "Data Source=db"
+                                      F_(f, "cbWindowsAuthentication").Checked = True
+                                      F_(f, "btnOK").PerformClick()
+                                  End Sub)
+            Click(e, "lvDatasource_Click")
+            d.Verify()
+        End Using
+        Dim dsd As DataSourceDefinition = A.ws.GetDataSourceContents(root & "/Shop")
+        Assert.Equal("Data Source=db", dsd.ConnectString)
+        Assert.True(dsd.WindowsCredentials)
+        Assert.Equal({"Shop"}, Names(List(e)))
+    End Sub
+
+    <Fact>
+    Public Sub Job07_New_report_from_rdl_file_overwrites_when_chosen()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "Sales")
+        Dim file As String = Temp("Sales.rdl")
+        IO.File.WriteAllBytes(file, Rdl("New sales"))
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        Using d As New Dialogs
+            d.On("frmNewReport", Sub(f)
+                                     Using inner As New Dialogs
+                                         inner.File(file)
+                                         F_(f, "btnLoad").PerformClick()
+                                     End Using
+                                     F_(f, "cbOverwrite").Checked = True
+                                     F_(f, "btnOK").PerformClick()
+                                 End Sub)
+            Click(e, "SQLServerReportToolStripMenuItem1_Click")
+            d.Verify()
+        End Using
+        Assert.Equal(IO.File.ReadAllBytes(file), A.ws.GetReportDefinition(root & "/Sales"))
+    End Sub
+
+    <Fact>
+    Public Sub Job08_Upload_rdl_and_rds_files_lists_the_failed_ones()
+        Dim root As String = Servers.Folder(A)
+        Dim report As String = Temp("Up1.rdl"), source As String = Temp("Up2.rds"), other As String = Temp("Up3.txt")
+        IO.File.WriteAllBytes(report, Rdl("Up"))
+        ' A shared data source file as the report designer writes it.
+        IO.File.WriteAllText(source, "<?xml version=""1.0"" encoding=""utf-8""?>" & vbCrLf & "<RptDataSource Name=""Up2""><ConnectionProperties>" &
+            "<Extension>SQL</Extension><ConnectString>Data Source=db</ConnectString><IntegratedSecurity>true</IntegratedSecurity></ConnectionProperties></RptDataSource>")
+        IO.File.WriteAllText(other, "text")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        Using d As New Dialogs
+            d.File(report, source, other).Error()
+            Click(e, "UploadToolStripMenuItem_Click")
+            d.Verify()
+            Assert.Contains("Up3.txt", d.Seen.Last())
+            Assert.DoesNotContain("Up2", d.Seen.Last())
+        End Using
+        Assert.Equal(ItemTypeEnum.Report, Servers.Item(A, root & "/Up1").Type)
+        Assert.Equal("Data Source=db", A.ws.GetDataSourceContents(root & "/Up2").ConnectString)
+    End Sub
+
+    <Fact>
+    Public Sub Job09_Delete_selected_list_items_after_confirmation()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "Del1")
+        Servers.Report(A, root, "Del2")
+        Servers.Report(A, root, "Keep")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "Del1", "Del2")
+        Using d As New Dialogs
+            d.Msg(DialogResult.Yes)
+            Click(e, "lvLoeschen_Click")
+            d.Verify()
+        End Using
+        Assert.Equal({"Keep"}, Names(List(e)))
+        Assert.Equal({"Keep"}, A.ws.ListChildren(root, False).Select(Function(i) i.Name))
+    End Sub
+
+    <Fact>
+    Public Sub Job10_Rename_from_tree_and_from_list()
+        Dim root As String = Servers.Folder(A)
+        Dim old As String = Servers.Folder(A, root, "Old")
+        Servers.Report(A, root, "R1")
+        Dim e As frmExplorer = Explorer()
+        Open(e, old)
+        Dim parent As String = Nothing, name As String = Nothing
+        Using d As New Dialogs
+            d.On("frmRename", Sub(f)
+                                  parent = F_(f, "txtPfad").Text
+                                  name = F_(f, "txtName").Text
+                                  F_(f, "txtName").Text = "New"
+                                  F_(f, "btnOK").PerformClick()
+                              End Sub)
+            Click(e, "tvUmbenennen_Click")
+            d.Verify()
+        End Using
+        Assert.Equal(root & "/", parent)
+        Assert.Equal("Old", name)
+        Assert.Single(Tree(e).Nodes.Find(root & "/New", True))
+
+        Open(e, root)
+        [Select](e, "R1")
+        Using d As New Dialogs
+            d.On("frmRename", Sub(f)
+                                  F_(f, "txtName").Text = "R2"
+                                  F_(f, "btnOK").PerformClick()
+                              End Sub)
+            Click(e, "lvUmbenennen_Click")
+            d.Verify()
+        End Using
+        Assert.Equal({"New", "R2"}, Names(List(e)))
+    End Sub
+
+    <Fact>
+    Public Sub Job11_Move_list_items_to_chosen_folder()
+        Dim root As String = Servers.Folder(A)
+        Dim target As String = Servers.Folder(A, root, "Target")
+        Servers.Report(A, root, "M1")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "M1")
+        Using d As New Dialogs
+            d.On("frmMove", MoveTo(target))
+            Click(e, "lvVerschieben_Click")
+            d.Verify()
+        End Using
+        Assert.NotNull(Servers.Item(A, target & "/M1"))
+        Assert.Equal({"Target"}, Names(List(e)))
+    End Sub
+
+    <Fact>
+    Public Sub Job12_Copy_tree_folder_recursively_to_another_server()
+        Dim root As String = Servers.Folder(A)
+        Dim source As String = Servers.Folder(A, root, "Src")
+        Servers.Folder(A, source, "Deep")
+        Servers.Report(A, source, "C1")
+        A.ws.SetProperties(source & "/C1", {New [Property] With {.Name = "Description", .Value = "Copied"}})
+        Dim target As String = Servers.Folder(Servers.B)
+        Dim e As frmExplorer = Explorer()
+        Using d As New Dialogs
+            d.On("frmAddRS", AddRS(Servers.UrlB))
+            Click(e, "HinzufügenToolStripMenuItem_Click")
+            d.Verify()
+        End Using
+        Settle(e)
+        Open(e, source)
+        Using d As New Dialogs
+            d.On("frmMove", MoveTo(target, 1))
+            Click(e, "tvKopieren_Click")
+            d.Verify()
+        End Using
+        Assert.Equal(ItemTypeEnum.Folder, Servers.Item(Servers.B, target & "/Src/Deep").Type)
+        Assert.Equal("Copied", Servers.Item(Servers.B, target & "/Src/C1").Description)
+        Assert.Equal(A.ws.GetReportDefinition(source & "/C1"), Servers.B.ws.GetReportDefinition(target & "/Src/C1"))
+        Assert.NotNull(Servers.Item(A, source & "/C1"))
+    End Sub
+
+    <Fact>
+    Public Sub Job13_Export_report_as_PDF_to_file()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "Ex1")
+        Dim file As String = Temp("Ex1.pdf")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "Ex1")
+        Using d As New Dialogs
+            d.File(file)
+            Click(e, "AdobePDFToolStripMenuItem_Click")
+            d.Verify()
+        End Using
+        Assert.StartsWith("%PDF", Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(file)))
+    End Sub
+
+    <Fact>
+    Public Sub Job14_Save_report_definition_to_file()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "Def1")
+        Dim file As String = Temp("Def1.rdl")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "Def1")
+        Using d As New Dialogs
+            d.File(file)
+            Click(e, "SQLServerReportToolStripMenuItem_Click")
+            d.Verify()
+        End Using
+        Assert.Equal(A.ws.GetReportDefinition(root & "/Def1"), IO.File.ReadAllBytes(file))
+    End Sub
+
+    <Fact>
+    Public Sub Job15_Snapshot_of_each_selected_report()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "S1")
+        Servers.Report(A, root, "S2")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "S1", "S2")
+        Click(e, "SnapshotErstellenToolStripMenuItem_Click")
+        Assert.Single(A.ws.ListReportHistory(root & "/S1"))
+        Assert.Single(A.ws.ListReportHistory(root & "/S2"))
+    End Sub
+
+    <Fact>
+    Public Sub Job16_Item_properties_from_list_and_tree_show_and_save_values()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "P1")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "P1")
+        Dim shown As New List(Of String)
+        Using d As New Dialogs
+            d.On("frmProperties", Sub(f)
+                                      shown.Add(F_(f, "txtPath").Text)
+                                      shown.AddRange({"lvSnapshots", "lvSecurity", "lvDataSource", "lvParameter"}.Select(Function(n) String.Join(",", Names(F_(f, n)))))
+                                      F_(f, "txtBeschreibung").Text = "Quarterly"
+                                      F_(f, "cbVersteckt").Checked = True
+                                      F_(f, "btnOK").PerformClick()
+                                  End Sub)
+            Click(e, "EigenschaftenToolStripMenuItem_Click")
+            d.On("frmProperties", Sub(f)
+                                      F_(f, "txtBeschreibung").Text = "Folder text"
+                                      F_(f, "btnOK").PerformClick()
+                                  End Sub)
+            Click(e, "EigenschaftenToolStripMenuItem_Click_1")
+            d.Verify()
+        End Using
+        Assert.Equal({root & "/P1", "No items available", "BUILTIN\Administrators", "Shop", "Year"}, shown)
+        Assert.Equal("Quarterly", Servers.Item(A, root & "/P1").Description)
+        Assert.True(Servers.Item(A, root & "/P1").Hidden)
+        Assert.Equal(Drawing.Color.Red, List(e).Items(0).ForeColor)
+        Assert.Equal("Folder text", Servers.Item(A, root).Description)
+    End Sub
+
+    <Fact>
+    Public Sub Job17_Server_properties_from_server_node()
+        Dim e As frmExplorer = Explorer()
+        Tree(e).SelectedNode = Tree(e).Nodes(0)
+        Dim values As New Dictionary(Of String, String)
+        Using d As New Dialogs
+            d.On("frmServerProperties", Sub(f)
+                                            For Each i As ListViewItem In F_(f, "lvEigenschaften").Items
+                                                values(i.Text) = i.SubItems(1).Text
+                                            Next
+                                            F_(f, "btnOK").PerformClick()
+                                        End Sub)
+            Click(e, "EigenschaftenToolStripMenuItem_Click_1")
+            d.Verify()
+        End Using
+        Assert.Equal(Servers.UrlA & "/ReportService2005.asmx", values("URL"))
+        Assert.False(String.IsNullOrEmpty(values("Edition")))
+        Assert.False(String.IsNullOrEmpty(values("Version number")))
+    End Sub
+
+    <Fact>
+    Public Sub Job18_Preview_shows_the_report_the_server_renders()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "Pre1", Rdl("Preview text"))
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "Pre1")
+        Dim shown As String = Nothing
+        Using d As New Dialogs
+            d.On("frmPreview", Sub(f)
+                                   shown = F_(F_(f, "ReportViewer"), "Rendering").Text
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub)
+            Click(e, "lvPreview_Click")
+            d.Verify()
+        End Using
+        Assert.Contains("Preview text", shown)
+    End Sub
+
+    <Fact>
+    Public Sub Job19_Report_definition_viewer_shows_tree_and_info_report()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "Rdl1", Rdl("Rdl1", "Amount"))
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        [Select](e, "Rdl1")
+        Dim top As TreeNode = Nothing, sources As String() = Nothing, grids As Integer
+        Using d As New Dialogs
+            d.On("frmShowRDL", Sub(f)
+                                   top = F_(f, "tvRDL").Nodes(0)
+                                   Dim viewer As Control = F_(f, "ReportViewer")
+                                   sources = CType(F_(viewer, "LocalReport").DataSources, IEnumerable(Of Microsoft.Reporting.WinForms.ReportDataSource)).Select(Function(s) s.Name & s.Value.Rows.Count).ToArray()
+                                   grids = viewer.Controls(0).Controls.OfType(Of DataGridView).Count
+                                   F_(f, "btnOK").PerformClick()
+                               End Sub)
+            Click(e, "RDLViewerToolStripMenuItem_Click")
+            d.Verify()
+        End Using
+        Assert.Equal("Report", top.Text)
+        Assert.Contains("DataSets", top.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Equal({"RDLDataSet_Generic1", "RDLDataSet_Security1", "RDLDataSet_DataSources1", "RDLDataSet_Queries1", "RDLDataSet_Fields1"}, sources)
+        Assert.Equal(5, grids)
+    End Sub
+
+    <Fact>
+    Public Sub Job20_Search_reports_by_name_lists_no_folders()
+        Dim root As String = Servers.Folder(A)
+        Dim zeta As String = Servers.Folder(A, root, "Zeta")
+        Servers.Report(A, zeta, "Zeta report")
+        Servers.Report(A, root, "Other")
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        F_(e, "txtSearch").Text = "zeta"
+        Click(e, "SToolStripMenuItem_Click")
+        Assert.Equal({"Zeta report"}, Names(List(e)))
+    End Sub
+
+    <Fact>
+    Public Sub Job21_Index_server_then_search_indexed_columns()
+        Dim e As frmExplorer = Explorer()
+        Dim root As String = Servers.Folder(A)
+        Servers.Report(A, root, "Idx1", Rdl("Idx1", "IdxColumn21"))
+        Tree(e).SelectedNode = Tree(e).Nodes(0)
+        Using d As New Dialogs
+            d.On("frmReindex", Sub(f)
+                                   Dim ok As Button = F_(f, "btnOK")
+                                   Dim until As Date = Now.AddSeconds(60)
+                                   Do Until ok.Enabled OrElse Now > until
+                                       Application.DoEvents()
+                                       Thread.Sleep(10)
+                                   Loop
+                                   ok.PerformClick()
+                               End Sub)
+            Click(e, "IndexServerToolStripMenuItem_Click")
+            d.Verify()
+        End Using
+        F_(e, "txtSearch").Text = "IdxColumn21"
+        Click(e, "RDLIToolStripMenuItem_Click")
+        Dim t As DataTable = F_(e, "dgvSearch").DataSource
+        Assert.Equal(root & "/Idx1", t.Rows.Cast(Of DataRow).Single()("Path"))
+        Assert.Same(F_(e, "tpSearch"), F_(e, "TabControl").SelectedTab)
+    End Sub
+
+    <Fact>
+    Public Sub Job22_Refresh_reloads_tree_and_list()
+        Dim root As String = Servers.Folder(A)
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        Dim added As String = Servers.Folder(A, root, "Later")
+        Servers.Report(A, root, "LaterReport")
+        Click(e, "ToolStripButton1_Click")
+        Settle(e)
+        Assert.Single(Tree(e).Nodes.Find(added, True))
+        Assert.Equal({"Later", "LaterReport"}, Names(List(e)))
+    End Sub
+
+    <Fact>
+    Public Sub Job23_Info_licence_and_exit()
+        Dim e As frmExplorer = Explorer()
+        Dim version As String = Nothing, licence As String = Nothing
+        Using d As New Dialogs
+            d.On("frmInfo", Sub(f)
+                                version = F_(f, "Version").Text
+                                F_(f, "btnOK").PerformClick()
+                            End Sub)
+            d.On("frmLicense", Sub(f)
+                                   licence = F_(f, "txtLicense").Text
+                                   F_(f, "btnOK").PerformClick()
+                               End Sub)
+            Click(e, "InfoToolStripMenuItem_Click")
+            Click(e, "LicenseToolStripMenuItem_Click")
+            d.Verify()
+        End Using
+        Assert.Matches("^Version \d+\.\d+", version)
+        Assert.False(String.IsNullOrWhiteSpace(licence))
+        Click(e, "BeendenToolStripMenuItem_Click")
+        Assert.False(e.Visible)
+    End Sub
+End Class
