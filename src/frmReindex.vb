@@ -12,7 +12,7 @@ Public Class frmReindex
     End Property
 
     Private Sub frmReindex_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        lblStatus.Text = "Indexing " & RS.URL & " ..."
+        lblStatus.Text = "Indexing ReportServer ..."
         bwReindex.RunWorkerAsync()
     End Sub
 

@@ -37,7 +37,7 @@ Partial Class frmServerProperties
         Me.lvEigenschaften.Location = New System.Drawing.Point(12, 12)
         Me.lvEigenschaften.MultiSelect = False
         Me.lvEigenschaften.Name = "lvEigenschaften"
-        Me.lvEigenschaften.Size = New System.Drawing.Size(440, 250)
+        Me.lvEigenschaften.Size = New System.Drawing.Size(560, 250)
         Me.lvEigenschaften.TabIndex = 0
         Me.lvEigenschaften.UseCompatibleStateImageBehavior = False
         Me.lvEigenschaften.View = System.Windows.Forms.View.Details
@@ -50,12 +50,12 @@ Partial Class frmServerProperties
         'chWert
         '
         Me.chWert.Text = "Value"
-        Me.chWert.Width = 276
+        Me.chWert.Width = 396
         '
         'btnOK
         '
         Me.btnOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnOK.Location = New System.Drawing.Point(377, 271)
+        Me.btnOK.Location = New System.Drawing.Point(497, 271)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(75, 23)
         Me.btnOK.TabIndex = 1
@@ -66,7 +66,7 @@ Partial Class frmServerProperties
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(464, 306)
+        Me.ClientSize = New System.Drawing.Size(584, 306)
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.lvEigenschaften)
         Me.MaximizeBox = False

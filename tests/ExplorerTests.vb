@@ -407,7 +407,7 @@ Public Class ExplorerTests
             d.Verify()
         End Using
         Assert.Equal("Report", top.Text)
-        Assert.Contains("DataSets", top.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Contains("DataSets", top.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         Assert.Equal({"RDLDataSet_Generic1", "RDLDataSet_Security1", "RDLDataSet_DataSources1", "RDLDataSet_Queries1", "RDLDataSet_Fields1"}, sources)
         Assert.Equal(5, grids)
     End Sub

@@ -153,6 +153,9 @@ Public MustInherit Class Fixtures
 
     Protected Sub New()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
+        ' A control touched from another thread then fails at once instead of corrupting the window system's state.
+        Control.CheckForIllegalCrossThreadCalls = True
+
     End Sub
 
     ''' <summary>A field or property of any visibility (WithEvents controls are properties).</summary>
