@@ -319,13 +319,13 @@ Partial Public Class frmExplorer
         Dim destP As String = DestFolder
 
         Dim objneu As New ReportService.CatalogItem
-        objneu.Path = DestFolder & "/" & itemName
+        objneu.Path = PathCombine(DestFolder, itemName)
         objneu.Name = itemName
         ' Uses the same naming scheme as moves: "Copy of " is prefixed until IsExist finds nothing
         ' at the path.
         While IsExist(objneu, DestinationServer.ws) = True
             objneu.Name = "Copy of " & objneu.Name
-            objneu.Path = DestFolder & "/" & objneu.Name
+            objneu.Path = PathCombine(DestFolder, objneu.Name)
         End While
 
         itemName = objneu.Name
@@ -336,12 +336,12 @@ Partial Public Class frmExplorer
                 ' Overwrite is True, but the loop above has already picked a free name.
                 DestinationServer.ws.CreateReport(itemName, destP, True, content, Nothing)
                 ' Description and Hidden are copied after creation through SetProperties.
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
             Case RSToolKit.ReportService.ItemTypeEnum.DataSource
                 Dim content As ReportService.DataSourceDefinition = Nothing
                 content = ActualRS.ws.GetDataSourceContents(obj.Path)
                 DestinationServer.ws.CreateDataSource(itemName, destP, True, content, Nothing)
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
             Case RSToolKit.ReportService.ItemTypeEnum.Folder
                 DestinationServer.ws.CreateFolder(itemName, DestFolder, Nothing)
                 ' Avoids a double slash at the root: "/" plus "Sales" gives "/Sales", while "/A"
@@ -364,12 +364,12 @@ Partial Public Class frmExplorer
                 Dim content As Byte() = Nothing
                 content = ActualRS.ws.GetModelDefinition(obj.Path)
                 DestinationServer.ws.CreateModel(itemName, destP, content, Nothing)
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
             Case RSToolKit.ReportService.ItemTypeEnum.Resource
                 Dim content() As Byte
                 content = ActualRS.ws.GetResourceContents(obj.Path, obj.MimeType)
                 DestinationServer.ws.CreateResource(itemName, destP, True, content, obj.MimeType, Nothing)
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
             Case Else
                 ShowException("Unsupported Object")
         End Select
@@ -445,7 +445,7 @@ Partial Public Class frmExplorer
         ' the pointer.
         Dim target As TreeNode = tree.SelectedNode
         Dim result As DialogResult = _
-            MessageBox.Show(String.Format("Move Folder '{0}' to '{1}'?", CType(nodeSource.Tag, ReportService.CatalogItem).Path, CType(target.Tag, ReportService.CatalogItem).Path), _
+            MessageBox.Show(String.Format("Move Folder '{0}' to '{1}'?", nodeSource.Name, target.Name), _
                             "Move Folder", _
                             MessageBoxButtons.OKCancel, _
                             MessageBoxIcon.Question, _
@@ -472,7 +472,7 @@ Partial Public Class frmExplorer
                     OldName = nc.Path.Substring(nc.Path.LastIndexOf("/") + 1, nc.Path.Length - (nc.Path.LastIndexOf("/") + 1))
                     ' ActualRS here is the server of the drop target, because selecting that node
                     ' during DragOver ran SetActualRS.
-                    Me.ActualRS.ws.MoveItem(nc.Path, Pfad & "/" & OldName)
+                    Me.ActualRS.ws.MoveItem(nc.Path, PathCombine(Pfad, OldName))
                     UpdateTV()
                 Catch ex As Exception
                     ShowException("An error has occurred.", ex)
