@@ -769,6 +769,8 @@ Partial Class frmExplorer
       Me.txtSearch.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
       Me.txtSearch.Name = "txtSearch"
       Me.txtSearch.Size = New System.Drawing.Size(300, 25)
+      ' Mono sizes a ToolStripTextBox by its text, so the minimum keeps the search box at its designed width.
+      Me.txtSearch.Control.MinimumSize = Me.txtSearch.Size
       '
       'tssbSearch
       '
