@@ -465,10 +465,15 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job23_Info_licence_and_exit()
+    Public Sub Job23_Schema_page_info_licence_and_exit()
         Dim e As frmExplorer = Explorer()
-        Dim version As String = Nothing, licence As String = Nothing
+        Tree(e).SelectedNode = Tree(e).Nodes(0)
+        Dim version As String = Nothing, licence As String = Nothing, schema As String = Nothing
         Using d As New Dialogs
+            d.On("frmBrowser", Sub(f)
+                                   schema = F_(f, "strURL")
+                                   f.DialogResult = DialogResult.Cancel
+                               End Sub)
             d.On("frmInfo", Sub(f)
                                 version = F_(f, "Version").Text
                                 F_(f, "btnOK").PerformClick()
@@ -477,11 +482,14 @@ Public Class ExplorerTests
                                    licence = F_(f, "txtLicense").Text
                                    F_(f, "btnOK").PerformClick()
                                End Sub)
+            Click(e, "ReportDefinitionLanguageXMLSchemaToolStripMenuItem1_Click")
             Click(e, "InfoToolStripMenuItem_Click")
             Click(e, "LicenseToolStripMenuItem_Click")
             d.Verify()
         End Using
+        Assert.Equal(Servers.UrlA & "/reportdefinition.xsd", schema)
         Assert.Matches("^Version \d+\.\d+", version)
+
         Assert.False(String.IsNullOrWhiteSpace(licence))
         Click(e, "BeendenToolStripMenuItem_Click")
         Assert.False(e.Visible)

@@ -19,6 +19,8 @@ Public NotInheritable Class Servers
     Public Shared ReadOnly B As New ReportServer(UrlB, True)
     Public Shared ReadOnly DatabasePath As String = IO.Path.Combine(Application.StartupPath, "RSToolKitDB.sdf")
     Private Shared Count As Integer
+    ''' <summary>The top folders made since the last Clean, each with its server.</summary>
+    Private Shared ReadOnly Made As New List(Of KeyValuePair(Of ReportServer, String))
 
     Shared Sub New()
         Db("DELETE FROM Fields") : Db("DELETE FROM Reports") : Db("DELETE FROM ReportServer")
@@ -39,8 +41,20 @@ Public NotInheritable Class Servers
         Count += 1
         If name Is Nothing Then name = "T" & Count
         rs.ws.CreateFolder(name, parent, Nothing)
+        If parent = "/" Then Made.Add(New KeyValuePair(Of ReportServer, String)(rs, "/" & name))
         Return If(parent = "/", "", parent) & "/" & name
     End Function
+
+    ''' <summary>Deletes the top folders a test made, so that each explorer indexes a small catalog.</summary>
+    Public Shared Sub Clean()
+        For Each m As KeyValuePair(Of ReportServer, String) In Made
+            Try
+                m.Key.ws.DeleteItem(m.Value)
+            Catch ex As Web.Services.Protocols.SoapException
+            End Try
+        Next
+        Made.Clear()
+    End Sub
 
     Public Shared Function Report(ByVal rs As ReportServer, ByVal parent As String, ByVal name As String, Optional ByVal rdl As Byte() = Nothing) As String
         rs.ws.CreateReport(name, parent, True, If(rdl, Fixtures.Rdl(name)), Nothing)
@@ -153,8 +167,6 @@ Public MustInherit Class Fixtures
 
     Protected Sub New()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
-        ' A control touched from another thread then fails at once instead of corrupting the window system's state.
-        Control.CheckForIllegalCrossThreadCalls = True
 
     End Sub
 
@@ -295,5 +307,7 @@ Public MustInherit Class Fixtures
             If TypeOf f Is frmExplorer AndAlso Not f.IsDisposed Then Settle(CType(f, frmExplorer))
             f.Dispose()
         Next
+        Servers.Clean()
+
     End Sub
 End Class

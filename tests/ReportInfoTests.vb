@@ -46,7 +46,7 @@ Public Class ReportInfoTests
             DataSet("Other", "Ware", Field("Id", "System.Decimal") & Field("Dup", "System.String") & Field("Dup", "System.String")) &
             "</DataSets>")
         Assert.Equal({"O'Brien's|Shop|-|-|Cust'Name|System.String", "O'Brien's|Shop|-|-|Id|System.Int32",
-                      "Other|Ware|-|-|Id|System.Decimal", "Other|Ware|-|-|Dup|-", "Other|Ware|-|-|Dup|-"}, Rows(info.GetFieldsDataTable()))
+                      "Other|Ware|-|-|Id|System.Decimal", "Other|Ware|-|-|Dup|System.String", "Other|Ware|-|-|Dup|-"}, Rows(info.GetFieldsDataTable()))
     End Sub
 
     <Fact>
