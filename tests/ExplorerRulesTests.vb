@@ -47,7 +47,7 @@ Public Class ExplorerRulesTests
         Servers.Folder(A, Servers.Folder(A), "Ypsilon")
         Dim e As frmExplorer = Explorer()
         Tree(e).SelectedNode = Tree(e).Nodes(0)
-        F_(e, "txtSearch").Text = "Ypsilon"
+        Member(e, "txtSearch").Text = "Ypsilon"
         Click(e, "SToolStripMenuItem_Click")
         Assert.Empty(List(e).Items)
     End Sub

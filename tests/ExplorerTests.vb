@@ -14,8 +14,8 @@ Public Class ExplorerTests
     Public Sub Job01_Start_shows_splash_then_asks_for_a_first_server_centred_on_screen()
         Using s As New frmSplash
             s.Show()
-            Assert.Matches("^Version \d+\.\d\d$", F_(s, "Version").Text)
-            Assert.NotEqual("Copyright", F_(s, "Copyright").Text)
+            Assert.Matches("^Version \d+\.\d\d$", Member(s, "Version").Text)
+            Assert.NotEqual("Copyright", Member(s, "Copyright").Text)
         End Using
         Dim e As frmExplorer = Track(New frmExplorer)
         Dim position As FormStartPosition
@@ -56,7 +56,7 @@ Public Class ExplorerTests
         Tree(e).SelectedNode = Tree(e).Nodes(0)
         Click(e, "LöschenToolStripMenuItem_Click")
         Assert.Empty(Tree(e).Nodes)
-        Assert.Empty(CType(F_(e, "RS"), ArrayList))
+        Assert.Empty(CType(Member(e, "RS"), ArrayList))
     End Sub
 
     <Fact>
@@ -77,7 +77,7 @@ Public Class ExplorerTests
         Assert.Equal("Folder", items("Sub").SubItems(1).Text)
         Assert.Equal(Drawing.Color.Red, items("Secret").ForeColor)
         Assert.NotEqual(Drawing.Color.Red, items("Visible").ForeColor)
-        Assert.Equal(Servers.UrlA.Replace("ReportServer", "Reports") & root, F_(e, "txtCurrentPath").Text)
+        Assert.Equal(Servers.UrlA.Replace("ReportServer", "Reports") & root, Member(e, "txtCurrentPath").Text)
 
         [Select](e, "Sub")
         Invoke(e, "lvReports_MouseDoubleClick", Nothing, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
@@ -86,7 +86,7 @@ Public Class ExplorerTests
 
         Click(e, "ListeToolStripMenuItem_Click")
         Assert.Equal(View.List, List(e).View)
-        Assert.True(F_(e, "lvListe").Checked)
+        Assert.True(Member(e, "lvListe").Checked)
     End Sub
 
     <Fact>
@@ -97,9 +97,9 @@ Public Class ExplorerTests
         Dim shown As String = Nothing
         Using d As New Dialogs
             d.On("frmNewFolder", Sub(f)
-                                     shown = F_(f, "txtPfad").Text
-                                     F_(f, "txtOrdner").Text = "Neu"
-                                     F_(f, "btnOK").PerformClick()
+                                     shown = Member(f, "txtPfad").Text
+                                     Member(f, "txtOrdner").Text = "Neu"
+                                     Member(f, "btnOK").PerformClick()
                                  End Sub)
             Click(e, "OrdnerToolStripMenuItem1_Click")
             d.Verify()
@@ -116,10 +116,10 @@ Public Class ExplorerTests
         Open(e, root)
         Using d As New Dialogs
             d.On("frmDataSource", Sub(f)
-                                      F_(f, "txtName").Text = "Shop"
-                                      F_(f, "txtConnectionString").Text = "Data Source=db"
-                                      F_(f, "cbWindowsAuthentication").Checked = True
-                                      F_(f, "btnOK").PerformClick()
+                                      Member(f, "txtName").Text = "Shop"
+                                      Member(f, "txtConnectionString").Text = "Data Source=db"
+                                      Member(f, "cbWindowsAuthentication").Checked = True
+                                      Member(f, "btnOK").PerformClick()
                                   End Sub)
             Click(e, "lvDatasource_Click")
             d.Verify()
@@ -142,10 +142,10 @@ Public Class ExplorerTests
             d.On("frmNewReport", Sub(f)
                                      Using inner As New Dialogs
                                          inner.File(file)
-                                         F_(f, "btnLoad").PerformClick()
+                                         Member(f, "btnLoad").PerformClick()
                                      End Using
-                                     F_(f, "cbOverwrite").Checked = True
-                                     F_(f, "btnOK").PerformClick()
+                                     Member(f, "cbOverwrite").Checked = True
+                                     Member(f, "btnOK").PerformClick()
                                  End Sub)
             Click(e, "SQLServerReportToolStripMenuItem1_Click")
             d.Verify()
@@ -203,10 +203,10 @@ Public Class ExplorerTests
         Dim parent As String = Nothing, name As String = Nothing
         Using d As New Dialogs
             d.On("frmRename", Sub(f)
-                                  parent = F_(f, "txtPfad").Text
-                                  name = F_(f, "txtName").Text
-                                  F_(f, "txtName").Text = "New"
-                                  F_(f, "btnOK").PerformClick()
+                                  parent = Member(f, "txtPfad").Text
+                                  name = Member(f, "txtName").Text
+                                  Member(f, "txtName").Text = "New"
+                                  Member(f, "btnOK").PerformClick()
                               End Sub)
             Click(e, "tvUmbenennen_Click")
             d.Verify()
@@ -219,8 +219,8 @@ Public Class ExplorerTests
         [Select](e, "R1")
         Using d As New Dialogs
             d.On("frmRename", Sub(f)
-                                  F_(f, "txtName").Text = "R2"
-                                  F_(f, "btnOK").PerformClick()
+                                  Member(f, "txtName").Text = "R2"
+                                  Member(f, "btnOK").PerformClick()
                               End Sub)
             Click(e, "lvUmbenennen_Click")
             d.Verify()
@@ -327,16 +327,16 @@ Public Class ExplorerTests
         Dim shown As New List(Of String)
         Using d As New Dialogs
             d.On("frmProperties", Sub(f)
-                                      shown.Add(F_(f, "txtPath").Text)
-                                      shown.AddRange({"lvSnapshots", "lvSecurity", "lvDataSource", "lvParameter"}.Select(Function(n) String.Join(",", Names(F_(f, n)))))
-                                      F_(f, "txtBeschreibung").Text = "Quarterly"
-                                      F_(f, "cbVersteckt").Checked = True
-                                      F_(f, "btnOK").PerformClick()
+                                      shown.Add(Member(f, "txtPath").Text)
+                                      shown.AddRange({"lvSnapshots", "lvSecurity", "lvDataSource", "lvParameter"}.Select(Function(n) String.Join(",", Names(Member(f, n)))))
+                                      Member(f, "txtBeschreibung").Text = "Quarterly"
+                                      Member(f, "cbVersteckt").Checked = True
+                                      Member(f, "btnOK").PerformClick()
                                   End Sub)
             Click(e, "EigenschaftenToolStripMenuItem_Click")
             d.On("frmProperties", Sub(f)
-                                      F_(f, "txtBeschreibung").Text = "Folder text"
-                                      F_(f, "btnOK").PerformClick()
+                                      Member(f, "txtBeschreibung").Text = "Folder text"
+                                      Member(f, "btnOK").PerformClick()
                                   End Sub)
             Click(e, "EigenschaftenToolStripMenuItem_Click_1")
             d.Verify()
@@ -355,10 +355,10 @@ Public Class ExplorerTests
         Dim values As New Dictionary(Of String, String)
         Using d As New Dialogs
             d.On("frmServerProperties", Sub(f)
-                                            For Each i As ListViewItem In F_(f, "lvEigenschaften").Items
+                                            For Each i As ListViewItem In Member(f, "lvEigenschaften").Items
                                                 values(i.Text) = i.SubItems(1).Text
                                             Next
-                                            F_(f, "btnOK").PerformClick()
+                                            Member(f, "btnOK").PerformClick()
                                         End Sub)
             Click(e, "EigenschaftenToolStripMenuItem_Click_1")
             d.Verify()
@@ -378,7 +378,7 @@ Public Class ExplorerTests
         Dim shown As String = Nothing
         Using d As New Dialogs
             d.On("frmPreview", Sub(f)
-                                   shown = F_(F_(f, "ReportViewer"), "Rendering").Text
+                                   shown = Member(Member(f, "ReportViewer"), "Rendering").Text
                                    f.DialogResult = DialogResult.Cancel
                                End Sub)
             Click(e, "lvPreview_Click")
@@ -397,11 +397,11 @@ Public Class ExplorerTests
         Dim top As TreeNode = Nothing, sources As String() = Nothing, grids As Integer
         Using d As New Dialogs
             d.On("frmShowRDL", Sub(f)
-                                   top = F_(f, "tvRDL").Nodes(0)
-                                   Dim viewer As Control = F_(f, "ReportViewer")
-                                   sources = CType(F_(viewer, "LocalReport").DataSources, IEnumerable(Of Microsoft.Reporting.WinForms.ReportDataSource)).Select(Function(s) s.Name & s.Value.Rows.Count).ToArray()
+                                   top = Member(f, "tvRDL").Nodes(0)
+                                   Dim viewer As Control = Member(f, "ReportViewer")
+                                   sources = CType(Member(viewer, "LocalReport").DataSources, IEnumerable(Of Microsoft.Reporting.WinForms.ReportDataSource)).Select(Function(s) s.Name & s.Value.Rows.Count).ToArray()
                                    grids = viewer.Controls(0).Controls.OfType(Of DataGridView).Count
-                                   F_(f, "btnOK").PerformClick()
+                                   Member(f, "btnOK").PerformClick()
                                End Sub)
             Click(e, "RDLViewerToolStripMenuItem_Click")
             d.Verify()
@@ -420,7 +420,7 @@ Public Class ExplorerTests
         Servers.Report(A, root, "Other")
         Dim e As frmExplorer = Explorer()
         Open(e, root)
-        F_(e, "txtSearch").Text = "zeta"
+        Member(e, "txtSearch").Text = "zeta"
         Click(e, "SToolStripMenuItem_Click")
         Assert.Equal({"Zeta report"}, Names(List(e)))
     End Sub
@@ -433,7 +433,7 @@ Public Class ExplorerTests
         Tree(e).SelectedNode = Tree(e).Nodes(0)
         Using d As New Dialogs
             d.On("frmReindex", Sub(f)
-                                   Dim ok As Button = F_(f, "btnOK")
+                                   Dim ok As Button = Member(f, "btnOK")
                                    Dim until As Date = Now.AddSeconds(60)
                                    Do Until ok.Enabled OrElse Now > until
                                        Application.DoEvents()
@@ -444,11 +444,11 @@ Public Class ExplorerTests
             Click(e, "IndexServerToolStripMenuItem_Click")
             d.Verify()
         End Using
-        F_(e, "txtSearch").Text = "IdxColumn21"
+        Member(e, "txtSearch").Text = "IdxColumn21"
         Click(e, "RDLIToolStripMenuItem_Click")
-        Dim t As DataTable = F_(e, "dgvSearch").DataSource
+        Dim t As DataTable = Member(e, "dgvSearch").DataSource
         Assert.Equal(root & "/Idx1", t.Rows.Cast(Of DataRow).Single()("Path"))
-        Assert.Same(F_(e, "tpSearch"), F_(e, "TabControl").SelectedTab)
+        Assert.Same(Member(e, "tpSearch"), Member(e, "TabControl").SelectedTab)
     End Sub
 
     <Fact>
@@ -471,16 +471,16 @@ Public Class ExplorerTests
         Dim version As String = Nothing, licence As String = Nothing, schema As String = Nothing
         Using d As New Dialogs
             d.On("frmBrowser", Sub(f)
-                                   schema = F_(f, "strURL")
+                                   schema = Member(f, "strURL")
                                    f.DialogResult = DialogResult.Cancel
                                End Sub)
             d.On("frmInfo", Sub(f)
-                                version = F_(f, "Version").Text
-                                F_(f, "btnOK").PerformClick()
+                                version = Member(f, "Version").Text
+                                Member(f, "btnOK").PerformClick()
                             End Sub)
             d.On("frmLicense", Sub(f)
-                                   licence = F_(f, "txtLicense").Text
-                                   F_(f, "btnOK").PerformClick()
+                                   licence = Member(f, "txtLicense").Text
+                                   Member(f, "btnOK").PerformClick()
                                End Sub)
             Click(e, "ReportDefinitionLanguageXMLSchemaToolStripMenuItem1_Click")
             Click(e, "InfoToolStripMenuItem_Click")

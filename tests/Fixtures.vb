@@ -112,9 +112,9 @@ Public Class Dialogs
     ''' <summary>Types the path (several are quoted) into a file dialog and presses its Open/Save button.</summary>
     Public Function File(ParamArray ByVal paths As String()) As Dialogs
         Return [On]("DialogForm", Sub(f)
-                                      Dim fd As Object = Fixtures.F_(f, "owner")
-                                      Fixtures.F_(fd, "fileNameComboBox").Text = If(paths.Length = 1, paths(0), String.Join(" ", paths.Select(Function(p) """" & p & """")))
-                                      Fixtures.F_(fd, "openSaveButton").PerformClick()
+                                      Dim fd As Object = Fixtures.Member(f, "owner")
+                                      Fixtures.Member(fd, "fileNameComboBox").Text = If(paths.Length = 1, paths(0), String.Join(" ", paths.Select(Function(p) """" & p & """")))
+                                      Fixtures.Member(fd, "openSaveButton").PerformClick()
                                   End Sub)
     End Function
 
@@ -167,11 +167,10 @@ Public MustInherit Class Fixtures
 
     Protected Sub New()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
-
     End Sub
 
     ''' <summary>A field or property of any visibility (WithEvents controls are properties).</summary>
-    Public Shared Function F_(ByVal obj As Object, ByVal name As String) As Object
+    Public Shared Function Member(ByVal obj As Object, ByVal name As String) As Object
         Const All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
         Dim t As Type = obj.GetType()
         Do Until t Is Nothing
@@ -203,9 +202,9 @@ Public MustInherit Class Fixtures
     ''' <summary>The answer to frmAddRS that registers url, with the current user or with user and password.</summary>
     Public Shared Function AddRS(ByVal url As String, Optional ByVal user As String = Nothing, Optional ByVal password As String = Nothing) As Action(Of Form)
         Return Sub(f)
-                   If user IsNot Nothing Then F_(f, "cbWSIS").Checked = False : F_(f, "txtWSUsername").Text = user : F_(f, "txtWSPassword").Text = password
-                   F_(f, "txtWSURL").Text = url
-                   F_(f, "btnAdd").PerformClick()
+                   If user IsNot Nothing Then Member(f, "cbWSIS").Checked = False : Member(f, "txtWSUsername").Text = user : Member(f, "txtWSPassword").Text = password
+                   Member(f, "txtWSURL").Text = url
+                   Member(f, "btnAdd").PerformClick()
                End Sub
     End Function
 
@@ -228,11 +227,11 @@ Public MustInherit Class Fixtures
     End Function
 
     Protected Shared Function Tree(ByVal e As frmExplorer) As TreeView
-        Return F_(e, "tvReportServer")
+        Return Member(e, "tvReportServer")
     End Function
 
     Protected Shared Function List(ByVal e As frmExplorer) As ListView
-        Return F_(e, "lvReports")
+        Return Member(e, "lvReports")
     End Function
 
     ''' <summary>Selects the folder's node in the explorer tree, which fills the list.</summary>
@@ -261,17 +260,16 @@ Public MustInherit Class Fixtures
     ''' <summary>The answer to frmMove that picks the server (by its place in the list) and the folder (root: "/").</summary>
     Public Shared Function MoveTo(ByVal path As String, Optional ByVal server As Integer = 0) As Action(Of Form)
         Return Sub(f)
-                   F_(f, "cbReportServer").SelectedIndex = server
-                   Dim tv As TreeView = F_(f, "tvOrdner")
+                   Member(f, "cbReportServer").SelectedIndex = server
+                   Dim tv As TreeView = Member(f, "tvOrdner")
                    tv.SelectedNode = If(path = "/", tv.Nodes(0), tv.Nodes.Find(path, True).Single())
-                   F_(f, "btnOK").PerformClick()
+                   Member(f, "btnOK").PerformClick()
                End Sub
     End Function
 
-
     ''' <summary>Waits until the explorer's background indexer has finished.</summary>
     Protected Shared Sub Settle(ByVal e As frmExplorer)
-        Dim bw As ComponentModel.BackgroundWorker = F_(e, "bwIndexer")
+        Dim bw As ComponentModel.BackgroundWorker = Member(e, "bwIndexer")
         Dim until As Date = Now.AddSeconds(120)
         Do While bw.IsBusy AndAlso Now < until
             Application.DoEvents()
@@ -308,6 +306,5 @@ Public MustInherit Class Fixtures
             f.Dispose()
         Next
         Servers.Clean()
-
     End Sub
 End Class

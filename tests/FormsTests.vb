@@ -25,7 +25,7 @@ Public Class FormsTests
     Public Sub Update_sends_no_placeholder_description_and_keeps_dialog_open_on_failure()
         Dim path As String = Servers.Report(A, Servers.Folder(A), "Pu1")
         Dim f As frmProperties = Properties(path)
-        Assert.Equal("n/a", F_(f, "txtBeschreibung").Text)
+        Assert.Equal("n/a", Member(f, "txtBeschreibung").Text)
         Click(f, "btnOK_Click")
         Assert.Equal(DialogResult.OK, f.DialogResult)
         Assert.Null(Servers.Item(A, path).Description)
@@ -44,7 +44,7 @@ Public Class FormsTests
     Public Sub Snapshots_are_created_exported_and_deleted()
         Dim path As String = Servers.Report(A, Servers.Folder(A), "Snap1", Rdl("Snapshot text"))
         Dim f As frmProperties = Properties(path)
-        Dim list As ListView = F_(f, "lvSnapshots")
+        Dim list As ListView = Member(f, "lvSnapshots")
         Assert.Equal({"No items available"}, Names(list))
         Click(f, "Button4_Click")
         Dim id As String = A.ws.ListReportHistory(path).Single().HistoryID
@@ -70,10 +70,10 @@ Public Class FormsTests
         A.ws.SetPolicies(path, {New Policy With {.GroupUserName = "alice", .Roles = {New Role With {.Name = "Browser"}}},
                                 New Policy With {.GroupUserName = "bob", .Roles = {New Role With {.Name = "Publisher"}}}})
         Dim f As frmProperties = Properties(path)
-        Pick(F_(f, "lvSecurity"), "alice")
+        Pick(Member(f, "lvSecurity"), "alice")
         Click(f, "Button1_Click")
         Assert.Equal({"bob:Publisher"}, Users(path))
-        Assert.Equal({"bob"}, Names(F_(f, "lvSecurity")))
+        Assert.Equal({"bob"}, Names(Member(f, "lvSecurity")))
     End Sub
 
     <Fact>
@@ -83,20 +83,20 @@ Public Class FormsTests
         Dim refusal As String = Nothing
         Using d As New Dialogs
             d.On("frmPolicies", Sub(p)
-                                    F_(p, "txtBenutzername").Text = "carol"
+                                    Member(p, "txtBenutzername").Text = "carol"
                                     Using inner As New Dialogs
                                         inner.Msg(DialogResult.OK)
-                                        F_(p, "btnAdd").PerformClick()
+                                        Member(p, "btnAdd").PerformClick()
                                         refusal = String.Join("", inner.Seen)
                                     End Using
-                                    CType(F_(p, "GroupBox1"), Control).Controls.OfType(Of CheckBox).First(Function(c) c.Text = "Browser").Checked = True
-                                    F_(p, "btnAdd").PerformClick()
+                                    CType(Member(p, "GroupBox1"), Control).Controls.OfType(Of CheckBox).First(Function(c) c.Text = "Browser").Checked = True
+                                    Member(p, "btnAdd").PerformClick()
                                 End Sub)
             Click(f, "Button2_Click")
             d.Verify()
         End Using
         Assert.Contains("mindestens eine Rolle", refusal)
         Assert.Equal({"carol:Browser", "BUILTIN\Administrators:Content Manager"}, Users(path))
-        Assert.Contains("carol", Names(F_(f, "lvSecurity")))
+        Assert.Contains("carol", Names(Member(f, "lvSecurity")))
     End Sub
 End Class

@@ -13,12 +13,19 @@ Public Class IndexTests
         Return Servers.Db("SELECT ColumnName FROM Fields WHERE ReportID = @p0", ReportRow(path)("ReportID")).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray()
     End Function
 
+    ''' <summary>Indexes server A; a database error would show a dialog.</summary>
+    Private Shared Sub Index()
+        Using d As New Dialogs
+            Call New ReindexServer(Servers.A).Start()
+            d.Verify()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Second_run_finds_server_report_and_fields_instead_of_adding_them()
         Dim path As String = Servers.Report(Servers.A, Servers.Folder(Servers.A), "Ix1", Rdl("Ix1", "FoiA", "FoiB"))
-        Dim index As New ReindexServer(Servers.A)
-        index.Start()
-        index.Start()
+        Index()
+        Index()
         Assert.Equal(1, Servers.Db("SELECT * FROM ReportServer WHERE URL = @p0", Servers.A.URL).Rows.Count)
         Assert.Equal(Servers.Item(Servers.A, path).ID, ReportRow(path)("ReportGUID"))
         Assert.Equal({"FoiA", "FoiB"}, Columns(path))
@@ -27,11 +34,11 @@ Public Class IndexTests
     <Fact>
     Public Sub Changed_report_is_updated_and_its_fields_replaced()
         Dim path As String = Servers.Report(Servers.A, Servers.Folder(Servers.A), "Ix2", Rdl("Ix2", "OldColumn"))
-        Call New ReindexServer(Servers.A).Start()
+        Index()
         ' Stored as indexed two days ago; the report then changes on the server.
         Servers.Db("UPDATE Reports SET ModifiedDate = @p0 WHERE Path = @p1", Now.AddDays(-2).ToString, path)
         Servers.Report(Servers.A, path.Substring(0, path.LastIndexOf("/")), "Ix2", Rdl("Ix2", "NewColumn"))
-        Call New ReindexServer(Servers.A).Start()
+        Index()
         Assert.Equal(Servers.Item(Servers.A, path).ModifiedDate.ToString, ReportRow(path)("ModifiedDate"))
         Assert.Equal({"NewColumn"}, Columns(path))
     End Sub
@@ -39,11 +46,11 @@ Public Class IndexTests
     <Fact>
     Public Sub Column_search_matches_filter_anywhere_in_column_name()
         Dim path As String = Servers.Report(Servers.A, Servers.Folder(Servers.A), "Ix3", Rdl("Ix3", "LikeCustomerName", "LikeOrderID"))
-        Call New ReindexServer(Servers.A).Start()
+        Index()
         Dim e As frmExplorer = Track(New frmExplorer)
         Dim found = Function(filter As String) As String()
                         Invoke(e, "SearchTables", filter)
-                        Return CType(F_(e, "dgvSearch").DataSource, DataTable).Rows.Cast(Of DataRow).Where(Function(r) r("Path").Equals(path)).Select(Function(r) CStr(r("ColumnName"))).ToArray()
+                        Return CType(Member(e, "dgvSearch").DataSource, DataTable).Rows.Cast(Of DataRow).Where(Function(r) r("Path").Equals(path)).Select(Function(r) CStr(r("ColumnName"))).ToArray()
                     End Function
         Assert.Equal({"LikeCustomerName"}, found("ikeCustom"))
         Assert.Equal({"LikeCustomerName", "LikeOrderID"}, found("").OrderBy(Function(c) c))

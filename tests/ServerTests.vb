@@ -48,7 +48,7 @@ Public Class ServerTests
         Dim f As frmAddRS = Track(New frmAddRS)
         f.Show()
         Dim refused = Function(url As String, dialog As String) As String
-                          F_(f, "txtWSURL").Text = url
+                          Member(f, "txtWSURL").Text = url
                           Using d As New Dialogs
                               d.On(dialog, Sub(x) x.DialogResult = DialogResult.OK)
                               Click(f, "btnAdd_Click")
@@ -57,7 +57,7 @@ Public Class ServerTests
                           End Using
                       End Function
         Assert.Contains("Sie müssen eine URL", refused("", "MessageBoxForm"))
-        Assert.Contains("kein gültiges Format", refused("127.0.0.1/ReportServer", "MessageBoxForm"))
+        Assert.Contains("kein gültiges Format", refused("ftp://host/ReportServer", "MessageBoxForm"))
         Assert.Contains("could not be established", refused(closed, "Form"))
         Assert.Equal(DialogResult.None, f.DialogResult)
     End Sub
