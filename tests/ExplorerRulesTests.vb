@@ -4,6 +4,7 @@ Imports RSToolKit.ReportService
 ''' The rules and branches under frmExplorer's jobs: its path helpers, IsExist and the "Copy of " naming, the search
 ''' that drops folders, deleting from the tree, moving from the tree and by dragging, copying to a server's root.
 ''' </summary>
+<Collection("Servers")>
 Public Class ExplorerRulesTests
     Inherits Fixtures
 

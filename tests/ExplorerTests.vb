@@ -5,6 +5,7 @@ Imports RSToolKit.ReportService
 ''' One test for each job of shared/JOBS.md, driven through frmExplorer's own handlers with server A registered the
 ''' way its user does it. Each test works in a folder of its own on the stand-in server.
 ''' </summary>
+<Collection("Servers")>
 Public Class ExplorerTests
     Inherits Fixtures
 

@@ -9,10 +9,25 @@ Imports ReportServerStandIn
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
+''' Every test class belongs to this collection, which removes the stand-in servers' site folders after its last test.
+''' (Their Stop unloads the ASP.NET domain, which under Mono aborts the calling thread or hangs at exit.)
+''' </summary>
+<CollectionDefinition("Servers")>
+Public Class ServersCollection
+    Implements ICollectionFixture(Of ServersCollection), IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Servers.Hosts.ForEach(Sub(h) IO.Directory.Delete(Fixtures.Member(h, "_Site"), True))
+    End Sub
+End Class
+
+
+''' <summary>
 ''' The two stand-in report servers of the test run (A for most tests, B as a second registered server), each on a
 ''' free loopback port, and the index database beside the runner, emptied once at the start.
 ''' </summary>
 Public NotInheritable Class Servers
+    Public Shared ReadOnly Hosts As New List(Of ReportServerHost)
     Public Shared ReadOnly UrlA As String = Start()
     Public Shared ReadOnly UrlB As String = Start()
     Public Shared ReadOnly A As New ReportServer(UrlA, True)
@@ -31,8 +46,8 @@ Public NotInheritable Class Servers
         l.Start()
         Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
         l.Stop()
-        Dim h As ReportServerHost = ReportServerHost.Start("http://127.0.0.1:" & port & "/")
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() h.Stop()
+        Hosts.Add(ReportServerHost.Start("http://127.0.0.1:" & port & "/"))
+
         Return "http://127.0.0.1:" & port & "/ReportServer"
     End Function
 

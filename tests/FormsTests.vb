@@ -4,6 +4,7 @@ Imports RSToolKit.ReportService
 ''' frmProperties' property update, snapshots and policy removal, and frmPolicies' role check, on a report of the
 ''' stand-in server.
 ''' </summary>
+<Collection("Servers")>
 Public Class FormsTests
     Inherits Fixtures
 

@@ -2,6 +2,7 @@
 ''' ReindexServer's find-or-insert of servers, reports and fields and its re-index of a changed report, and the
 ''' explorer's column search over the index.
 ''' </summary>
+<Collection("Servers")>
 Public Class IndexTests
     Inherits Fixtures
 

@@ -4,6 +4,7 @@ Imports RSToolKit.ReportService
 ''' ReportInfo's tables, read from a definition stored on the stand-in server: data sources, queries, security and
 ''' fields (data fields, ColumnExpression, rd:TypeName matching, quotes in names).
 ''' </summary>
+<Collection("Servers")>
 Public Class ReportInfoTests
     Inherits Fixtures
 

@@ -4,6 +4,7 @@ Imports RSToolKit.ReportService
 ''' <summary>
 ''' The rules of ReportServer (endpoint URL, credentials, connection check, folder tree) and frmAddRS's refusals.
 ''' </summary>
+<Collection("Servers")>
 Public Class ServerTests
     Inherits Fixtures
 
