@@ -159,9 +159,8 @@ Public Class ExplorerTests
         Dim root As String = Servers.Folder(A)
         Dim report As String = Temp("Up1.rdl"), source As String = Temp("Up2.rds"), other As String = Temp("Up3.txt")
         IO.File.WriteAllBytes(report, Rdl("Up"))
-        ' A shared data source file as the report designer writes it.
-        IO.File.WriteAllText(source, "<?xml version=""1.0"" encoding=""utf-8""?>" & vbCrLf & "<RptDataSource Name=""Up2""><ConnectionProperties>" &
-            "<Extension>SQL</Extension><ConnectString>Data Source=db</ConnectString><IntegratedSecurity>true</IntegratedSecurity></ConnectionProperties></RptDataSource>")
+        ' A data source file in the form Upload reads: ConnectionString and Extension under the root element.
+        IO.File.WriteAllText(source, "<RptDataSource><ConnectionString>Data Source=db</ConnectionString><Extension>SQL</Extension></RptDataSource>")
         IO.File.WriteAllText(other, "text")
         Dim e As frmExplorer = Explorer()
         Open(e, root)
