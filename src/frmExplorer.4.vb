@@ -99,7 +99,7 @@ Partial Public Class frmExplorer
     End Enum
 
     Private Sub bwIndexer_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwIndexer.DoWork
-        tslIndex.Text = "Indexing ReportSever has started..."
+        BeginInvoke(New MethodInvoker(Sub() tslIndex.Text = "Indexing ReportSever has started..."))
         ReIndex.Start()
     End Sub
 

@@ -164,6 +164,8 @@ Public Class ExplorerTests
         IO.File.WriteAllText(other, "text")
         Dim e As frmExplorer = Explorer()
         Open(e, root)
+        ' Mono's dialog reads several quoted names in its current folder, which must exist.
+        CType(Member(e, "ofdUpload"), FileDialog).InitialDirectory = IO.Path.GetDirectoryName(report)
         Using d As New Dialogs
             d.File(report, source, other).Error()
             Click(e, "UploadToolStripMenuItem_Click")

@@ -142,18 +142,25 @@ Public Class Dialogs
         If Active.Peek() IsNot Me Then Return
         ' A file dialog keeps its form from one showing to the next.
         Handled.RemoveWhere(Function(x) Not x.Visible)
-        Dim f As Form = Application.OpenForms.Cast(Of Form)().ToArray().LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not Handled.Contains(x))
+        Dim open As Form() = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
+        ' After a dialog that no answer waits for, every dialog is cancelled, so that the test ends.
+        If Unexpected > 0 Then Array.ForEach(open, Sub(x) x.DialogResult = DialogResult.Cancel)
+        Dim f As Form = open.LastOrDefault(Function(x) Not Handled.Contains(x))
         If f Is Nothing Then Return
         Handled.Add(f)
         Seen.Add(f.GetType().Name & ": " & f.Text & " " & Describe(f))
-        Try
-            If Answers.Count = 0 OrElse Answers.Peek().Key <> f.GetType().Name Then Throw New InvalidOperationException("not expected")
-            Answers.Dequeue().Value.Invoke(f)
-        Catch ex As Exception
-            Unexpected += 1
-            Seen.Add(ex.Message)
-            f.DialogResult = DialogResult.Cancel
-        End Try
+        Dim answer As Action(Of Form) = Sub(x) Throw New InvalidOperationException("not expected")
+        If Answers.Count > 0 AndAlso Answers.Peek().Key = f.GetType().Name Then answer = Answers.Dequeue().Value
+        ' Answered after this tick, so that a dialog the answer opens gets ticks of its own.
+        f.BeginInvoke(New Action(Sub()
+                                     Try
+                                         answer(f)
+                                     Catch ex As Exception
+                                         Unexpected += 1
+                                         Seen.Add(ex.Message)
+                                         f.DialogResult = DialogResult.Cancel
+                                     End Try
+                                 End Sub))
     End Sub
 
     Private Shared Function Describe(ByVal c As Control) As String
