@@ -491,7 +491,6 @@ Public Class ExplorerTests
         End Using
         Assert.Equal(Servers.UrlA & "/reportdefinition.xsd", schema)
         Assert.Matches("^Version \d+\.\d+", version)
-
         Assert.False(String.IsNullOrWhiteSpace(licence))
         Click(e, "BeendenToolStripMenuItem_Click")
         Assert.False(e.Visible)

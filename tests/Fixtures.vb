@@ -21,7 +21,6 @@ Public Class ServersCollection
     End Sub
 End Class
 
-
 ''' <summary>
 ''' The two stand-in report servers of the test run (A for most tests, B as a second registered server), each on a
 ''' free loopback port, and the index database beside the runner, emptied once at the start.
@@ -47,7 +46,6 @@ Public NotInheritable Class Servers
         Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
         l.Stop()
         Hosts.Add(ReportServerHost.Start("http://127.0.0.1:" & port & "/"))
-
         Return "http://127.0.0.1:" & port & "/ReportServer"
     End Function
 
