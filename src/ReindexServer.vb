@@ -138,9 +138,9 @@ Public Class ReindexServer
                 ModifiedDb = cmd.ExecuteScalar
                 Connection.Close()
 
-                ' Only the date parts are compared. A stored 09:00 and a server 17:00 on the same
-                ' day count as unchanged, and no update happens.
-                If Report.ModifiedDate.Date > ModifiedDb.Date Then
+                ' The full modification times are compared, so a change later on the same day
+                ' updates the entry too.
+                If Report.ModifiedDate > ModifiedDb Then
                     cmd.CommandText = "Update Reports " _
                         & "SET ServerID = @ServerID, Path = @Path, CreatedBy = @CreatedBy, CreationDate = @CreationDate, " _
                         & "ModifiedBy = @ModifiedBy, ModifiedDate = @ModifiedDate, ReportName = @ReportName " _

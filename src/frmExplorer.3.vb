@@ -243,6 +243,7 @@ Partial Public Class frmExplorer
             ' first.
             Exp = tvReportServer.SelectedNode.IsExpanded
         End If
+        tvReportServer.SelectedNode = Nothing
         tvReportServer.Nodes.Clear()
 
         ' A server that fails to load shows an error, and the remaining servers are still added.
@@ -339,9 +340,13 @@ Partial Public Class frmExplorer
                     lvPreview.Enabled = False
                     RDLViewerToolStripMenuItem.Enabled = False
                     lvOffline.Enabled = False
-                ' For other types, only the report-specific entries are switched off. The
-                ' remaining entries keep whatever state they had before.
+                ' For other types, the report-specific entries are switched off.
                 Case Else
+                    lvUmbenennen.Enabled = True
+                    lvLoeschen.Enabled = True
+                    lvVerschieben.Enabled = True
+                    lvEigenschaften.Enabled = True
+                    lvKopieren.Enabled = True
                     lvOffline.Enabled = False
                     lvSnapshot.Enabled = False
                     lvPreview.Enabled = False
@@ -442,6 +447,7 @@ Partial Public Class frmExplorer
             If objAddRS.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 RS.Add(objAddRS.ReportServer)
                 UpdateTV()
+                tvReportServer.SelectedNode = tvReportServer.Nodes(tvReportServer.Nodes.Count - 1)
 
                 ' Only the newly added server is indexed, and only when the indexer is idle; if it
                 ' is busy, nothing is queued, and a later refresh indexes all servers.

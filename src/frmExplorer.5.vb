@@ -416,6 +416,7 @@ Partial Public Class frmExplorer
                 frm.CatalogItem = CType(Me.tvReportServer.SelectedNode.Tag, RSToolKit.ReportService.CatalogItem)
                 frm.ReportServer = ActualRS
                 If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    UpdateTV()
                     UpdateLV()
                 End If
             End If

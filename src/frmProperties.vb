@@ -554,7 +554,7 @@ Public Class frmProperties
                 RenderService.LoadReport(CI.Path, HistoryID)
                 Result = RenderService.Render(RenderFormat, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                 ' Write the result into the file
-                Stream = System.IO.File.OpenWrite(sfExport.FileName)
+                Stream = System.IO.File.Create(sfExport.FileName)
                 Stream.Write(Result, 0, Result.Length)
                 Stream.Close()
             End If

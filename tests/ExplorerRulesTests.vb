@@ -54,6 +54,21 @@ Public Class ExplorerRulesTests
     End Sub
 
     <Fact>
+    Public Sub List_menu_enables_rename_delete_move_properties_and_copy_for_a_data_source()
+        Dim root As String = Servers.Folder(A)
+        A.ws.CreateDataSource("Ds", root, False, New DataSourceDefinition With {.ConnectString = "Data Source=db", .Extension = "SQL"}, Nothing)
+        Dim e As frmExplorer = Explorer()
+        Open(e, root)
+        ' An opening with nothing selected switches every command off.
+        [Select](e)
+        Click(e, "Item_ContextMenu")
+        [Select](e, "Ds")
+        Click(e, "Item_ContextMenu")
+        Assert.All({"lvUmbenennen", "lvLoeschen", "lvVerschieben", "lvEigenschaften", "lvKopieren"}, Sub(n) Assert.True(CType(Member(e, n), ToolStripItem).Enabled, n))
+        Assert.False(CType(Member(e, "lvPreview"), ToolStripItem).Enabled)
+    End Sub
+
+    <Fact>
     Public Sub Tree_delete_refuses_server_node_and_deletes_folder_after_confirmation()
         Dim root As String = Servers.Folder(A)
         Dim gone As String = Servers.Folder(A, root, "Gone")

@@ -46,6 +46,8 @@ Public Class ExplorerTests
         Dim node As TreeNode = Tree(e).Nodes(1)
         Dim rs As ReportServer = node.Tag
         Assert.Equal(Servers.UrlB & "/", node.Text)
+        Assert.Same(node, Tree(e).SelectedNode)
+        Assert.Same(rs, Member(e, "ActualRS"))
         Assert.Single(node.Nodes.Find(root, False))
         Assert.Equal("alice", CType(rs.ws.Credentials, Net.NetworkCredential).UserName)
         Assert.Equal(1, Servers.Db("SELECT * FROM Reports r JOIN ReportServer s ON s.ServerID = r.ServerID WHERE s.URL = @p0 AND r.Path = @p1", rs.URL, root & "/Reg").Rows.Count)
@@ -348,6 +350,7 @@ Public Class ExplorerTests
         Assert.True(Servers.Item(A, root & "/P1").Hidden)
         Assert.Equal(Drawing.Color.Red, List(e).Items(0).ForeColor)
         Assert.Equal("Folder text", Servers.Item(A, root).Description)
+        Assert.Equal("Folder text", CType(Tree(e).SelectedNode.Tag, CatalogItem).Description)
     End Sub
 
     <Fact>
@@ -463,6 +466,7 @@ Public Class ExplorerTests
         Click(e, "ToolStripButton1_Click")
         Settle(e)
         Assert.Single(Tree(e).Nodes.Find(added, True))
+        Assert.Same(Tree(e).Nodes.Find(root, True).Single(), Tree(e).SelectedNode)
         Assert.Equal({"Later", "LaterReport"}, Names(List(e)))
     End Sub
 

@@ -53,12 +53,14 @@ Public Class FormsTests
 
         Pick(list, list.Items(0).Text)
         Dim file As String = Temp("Snap1.csv")
+        IO.File.WriteAllText(file, New String("#"c, 4000))
         Using d As New Dialogs
-            d.File(file)
+            d.File(file).Msg(DialogResult.Yes)
             Click(f, "lvCSV_Click")
             d.Verify()
         End Using
         Assert.Contains("Snapshot text", IO.File.ReadAllText(file))
+        Assert.DoesNotContain("#", IO.File.ReadAllText(file))
 
         Click(f, "Button3_Click")
         Assert.Empty(A.ws.ListReportHistory(path))

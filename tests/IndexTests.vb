@@ -34,11 +34,10 @@ Public Class IndexTests
     End Sub
 
     <Fact>
-    Public Sub Changed_report_is_updated_and_its_fields_replaced()
+    Public Sub Report_changed_on_the_day_it_was_indexed_is_updated_and_its_fields_replaced()
         Dim path As String = Servers.Report(Servers.A, Servers.Folder(Servers.A), "Ix2", Rdl("Ix2", "OldColumn"))
         Index()
-        ' Stored as indexed two days ago; the report then changes on the server.
-        Servers.Db("UPDATE Reports SET ModifiedDate = @p0 WHERE Path = @p1", Now.AddDays(-2).ToString, path)
+        ' The report changes on the server on the day it was indexed.
         Servers.Report(Servers.A, path.Substring(0, path.LastIndexOf("/")), "Ix2", Rdl("Ix2", "NewColumn"))
         Index()
         Assert.Equal(Servers.Item(Servers.A, path).ModifiedDate.ToString, ReportRow(path)("ModifiedDate"))
