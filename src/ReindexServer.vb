@@ -162,10 +162,13 @@ Public Class ReindexServer
                     cmd.ExecuteNonQuery()
 
                     Connection.Close()
+                Else
+                    ' An unchanged report keeps the fields already stored.
+                    Return ReportID
                 End If
             End If
 
-            ' Runs for new, updated and unchanged reports alike.
+            ' Runs for new and updated reports.
             SetFields(ReportID, Report.GetFieldsDataTable)
         Catch SqlEx As SqlCeException
             ' Errors are shown in a dialog, and the ReportID found so far is returned. That is 0
@@ -173,6 +176,9 @@ Public Class ReindexServer
             ShowException("Connection Error", SqlEx)
         Catch ex As Exception
             ShowException("Connection Error", ex)
+        Finally
+            ' A step that failed while the connection was open leaves it closed for the next one.
+            Connection.Close()
         End Try
 
         Return ReportID
@@ -208,6 +214,8 @@ Public Class ReindexServer
             ShowException("Connection Error", SqlEx)
         Catch ex As Exception
             ShowException("Connection Error", ex)
+        Finally
+            Connection.Close()
         End Try
 
         Return ServerID

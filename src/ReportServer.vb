@@ -163,7 +163,7 @@ Public Class ReportServer
 
         ' For example, "…/ReportServer" becomes "…/ReportServer/ReportService2005.asmx". URLs that
         ' already end in the endpoint name are left unchanged.
-        If (WebServiceURL.EndsWith("2005.asmx") Or WebServiceURL.EndsWith("2005.asmx?=wsdl")) = False Then
+        If (WebServiceURL.EndsWith("2005.asmx") Or WebServiceURL.EndsWith("2005.asmx?wsdl")) = False Then
             If WebServiceURL.EndsWith("/") = False Then
                 WebServiceURL += "/"
             End If

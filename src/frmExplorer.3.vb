@@ -184,7 +184,7 @@ Partial Public Class frmExplorer
             For Each Item As ListViewItem In lvReports.SelectedItems
                 Dim objItem As CatalogItem = Item.Tag
                 Try
-                    DeleteItem(objItem.Path)
+                    If Not DeleteItem(objItem.Path) Then ShowException("An error occured while deleting elements.")
                 Catch ex As Exception
                     ShowException("An error occured while deleting elements.", ex)
                 End Try
@@ -264,7 +264,7 @@ Partial Public Class frmExplorer
         Else
             ' Restores the selection by node name only when exactly one node carries the current
             ' path.
-            If tvReportServer.Nodes.Find(strPath, True).Length = 1 And Not strPath Is Nothing Then
+            If Not strPath Is Nothing AndAlso tvReportServer.Nodes.Find(strPath, True).Length = 1 Then
                 tvReportServer.SelectedNode = tvReportServer.Nodes.Find(strPath, True)(0)
                 tvReportServer.SelectedNode.EnsureVisible()
                 If Exp Then
@@ -540,8 +540,9 @@ Partial Public Class frmExplorer
         ' The array is sized for every result and then shrunk to the non-folder count. For
         ' example, 5 results with 2 folders shrink to 3 entries; if all are folders, ReDim to -1
         ' leaves an empty array.
-        Dim Items(Results.Length - 1) As ListViewItem
+        Dim Items() As ListViewItem = {}
         If Not Results Is Nothing Then
+            ReDim Items(Results.Length - 1)
             Dim resultCount As Integer = 0
             For i As Integer = 0 To Results.Length - 1
                 If Not Results(i).Type = ItemTypeEnum.Folder Then
@@ -573,31 +574,31 @@ Partial Public Class frmExplorer
                 ' A format with no case here leaves strEncoding as Nothing.
                 Select Case ExportFormat
                     Case ExportEnum.CSV
-                        sfExport.Filter = "CSV-File (*.csv)|.csv"
+                        sfExport.Filter = "CSV-File (*.csv)|*.csv"
                         strEncoding = "CSV"
                     Case ExportEnum.EXCEL
-                        sfExport.Filter = "Microsoft Excel (*.xls)|.xls"
+                        sfExport.Filter = "Microsoft Excel (*.xls)|*.xls"
                         strEncoding = "EXCEL"
                     Case ExportEnum.HTMLOWC
-                        sfExport.Filter = "HTML Office Web Components (*.html)|.html"
+                        sfExport.Filter = "HTML Office Web Components (*.html)|*.html"
                         strEncoding = "HTMLOWC"
                     Case ExportEnum.PDF
-                        sfExport.Filter = "Adobe Acrobat (*.pdf)|.pdf"
+                        sfExport.Filter = "Adobe Acrobat (*.pdf)|*.pdf"
                         strEncoding = "PDF"
                     Case ExportEnum.XML
-                        sfExport.Filter = "XML-File (*.xml)|.xml"
+                        sfExport.Filter = "XML-File (*.xml)|*.xml"
                         strEncoding = "XML"
                     Case ExportEnum.Image
-                        sfExport.Filter = "Image (*.tiff)|.tiff"
+                        sfExport.Filter = "Image (*.tiff)|*.tiff"
                         strEncoding = "IMAGE"
                     Case ExportEnum.MHTML
-                        sfExport.Filter = "Web-Archive (*.mhtml)|.mhtml"
+                        sfExport.Filter = "Web-Archive (*.mhtml)|*.mhtml"
                         strEncoding = "MHTML"
                     Case ExportEnum.HTML3
-                        sfExport.Filter = "HTML 3.2 (*.html)|.html"
+                        sfExport.Filter = "HTML 3.2 (*.html)|*.html"
                         strEncoding = "HTML3.2"
                     Case ExportEnum.HTML4
-                        sfExport.Filter = "HTML 4.0 (*.html)|.html"
+                        sfExport.Filter = "HTML 4.0 (*.html)|*.html"
                         strEncoding = "HTML4.0"
                 End Select
 
@@ -618,9 +619,9 @@ Partial Public Class frmExplorer
                     ' argument; format stays Nothing and is passed as device info. The remaining
                     ' arguments are outputs.
                     outputStream = RenderService.Render(strEncoding, format, extension, mimeType, encoding, warnings, streamIDs)
-                    Dim Stream As FileStream = File.Create(sfExport.FileName)
-                    Stream.Write(outputStream, 0, outputStream.Length)
-                    Stream.Close()
+                    Using Stream As FileStream = File.Create(sfExport.FileName)
+                        Stream.Write(outputStream, 0, outputStream.Length)
+                    End Using
                 End If
             Catch ex As Exception
                 ShowException("An error occured while trying to export elements.", ex)
@@ -691,9 +692,13 @@ Partial Public Class frmExplorer
         Dim objNewFolder As New frmNewFolder
         objNewFolder.Pfad = Path
         If objNewFolder.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Creates the folder named in the dialog under Path, with no properties.
-            ActualRS.ws.CreateFolder(objNewFolder.txtOrdner.Text, Path, Nothing)
-            UpdateTV()
+            Try
+                ' Creates the folder named in the dialog under Path, with no properties.
+                ActualRS.ws.CreateFolder(objNewFolder.txtOrdner.Text, Path, Nothing)
+                UpdateTV()
+            Catch ex As Exception
+                ShowException("An error occured while creating a folder.", ex)
+            End Try
         End If
 
     End Sub

@@ -445,6 +445,8 @@ Partial Public Class frmExplorer
         ' The drop target is the selected node because DragOver selects whichever node is under
         ' the pointer.
         Dim target As TreeNode = tree.SelectedNode
+        ' A drop on empty tree space has no target node, and nothing is moved.
+        If target Is Nothing Then Exit Sub
         Dim result As DialogResult = _
             MessageBox.Show(String.Format("Move Folder '{0}' to '{1}'?", nodeSource.Name, target.Name), _
                             "Move Folder", _

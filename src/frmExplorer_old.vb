@@ -233,7 +233,7 @@ Public Class frmExplorer_old
             For Each item As ListViewItem In Me.lvReports.SelectedItems
                 Dim cat As ReportService.CatalogItem = CType(item.Tag, RSToolKit.ReportService.CatalogItem)
                 Try
-                    DeleteItem(cat.Path)
+                    If Not DeleteItem(cat.Path) Then ShowException("An error occured while deleting elements.")
                 Catch ex As Exception
                     ShowException("An error occured while deleting elements.", ex)
                 End Try
@@ -498,8 +498,8 @@ Public Class frmExplorer_old
 
             Dim frm As New frmAddRS
             frm.StartPosition = StartPosition
-            If frmAddRS.ShowDialog = Windows.Forms.DialogResult.OK Then
-                RS.Add(frmAddRS.ReportServer)
+            If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                RS.Add(frm.ReportServer)
                 UpdateTV()
             End If
         Catch ex As Exception
@@ -587,10 +587,11 @@ Public Class frmExplorer_old
             results = ActualRS.ws.FindItems("/", RSToolKit.ReportService.BooleanOperatorEnum.Or, scon)
             ' The array is sized for all hits and shrunk below to the j non-folder rows. If every
             ' hit is a folder, ReDim to -1 leaves an empty array.
-            Dim items(results.Length - 1) As ListViewItem
+            Dim items() As ListViewItem = {}
 
             Dim i, j As Integer
             If Not results Is Nothing Then
+                ReDim items(results.Length - 1)
                 j = 0
                 For i = 0 To results.Length - 1
                     If results(i).Type <> RSToolKit.ReportService.ItemTypeEnum.Folder Then
@@ -627,39 +628,39 @@ Public Class frmExplorer_old
                 Select Case ExportFormat
                     Case ExportEnum.CSV
                         ' Each filter is a description|pattern pair for the save dialog.
-                        sfExport.Filter = "CSV-File (*.csv)|.csv"
+                        sfExport.Filter = "CSV-File (*.csv)|*.csv"
                         Format = "CSV"
                     Case ExportEnum.EXCEL
-                        sfExport.Filter = "Microsoft Excel (*.xls)|.xls"
+                        sfExport.Filter = "Microsoft Excel (*.xls)|*.xls"
                         Format = "EXCEL"
                     Case ExportEnum.HTMLOWC
-                        sfExport.Filter = "HTML Office Web Components (*.html)|.html"
+                        sfExport.Filter = "HTML Office Web Components (*.html)|*.html"
                         Format = "HTMLOWC"
                     Case ExportEnum.PDF
-                        sfExport.Filter = "Adobe Acrobat (*.pdf)|.pdf"
+                        sfExport.Filter = "Adobe Acrobat (*.pdf)|*.pdf"
                         Format = "PDF"
                     Case ExportEnum.XML
-                        sfExport.Filter = "XML-File (*.xml)|.xml"
+                        sfExport.Filter = "XML-File (*.xml)|*.xml"
                         Format = "XML"
                     Case ExportEnum.IMAGE
-                        sfExport.Filter = "Image (*.tiff)|.tiff"
+                        sfExport.Filter = "Image (*.tiff)|*.tiff"
                         Format = "IMAGE"
                     Case ExportEnum.MHTML
-                        sfExport.Filter = "Web-Archive (*.mhtml)|.mhtml"
+                        sfExport.Filter = "Web-Archive (*.mhtml)|*.mhtml"
                         Format = "MHTML"
                     Case ExportEnum.HTML3
-                        sfExport.Filter = "HTML 3.2 (*.html)|.html"
+                        sfExport.Filter = "HTML 3.2 (*.html)|*.html"
                         Format = "HTML3.2"
                     Case ExportEnum.HTML4
-                        sfExport.Filter = "HTML 4.0 (*.html)|.html"
+                        sfExport.Filter = "HTML 4.0 (*.html)|*.html"
                         Format = "HTML4.0"
                 End Select
                 sfExport.FileName = ""
                 If sfExport.ShowDialog = Windows.Forms.DialogResult.OK Then
                     Dim bytes As Byte() = Nothing
-                    Dim fs As System.IO.FileStream = System.IO.File.OpenWrite(sfExport.FileName)
-                    fs.Write(bytes, 0, bytes.Length)
-                    fs.Close()
+                    Using fs As System.IO.FileStream = System.IO.File.OpenWrite(sfExport.FileName)
+                        fs.Write(bytes, 0, bytes.Length)
+                    End Using
                 End If
             Catch ex As Exception
                 Dim frm As New Microsoft.SqlServer.MessageBox.ExceptionMessageBox
@@ -739,8 +740,12 @@ Public Class frmExplorer_old
         Dim frm As New frmNewFolder
         frm.Pfad = Path
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ActualRS.ws.CreateFolder(frm.txtOrdner.Text, Path, Nothing)
-            UpdateTV()
+            Try
+                ActualRS.ws.CreateFolder(frm.txtOrdner.Text, Path, Nothing)
+                UpdateTV()
+            Catch ex As Exception
+                ShowException("An error occured while creating a folder.", ex)
+            End Try
         End If
     End Sub
 
@@ -910,11 +915,13 @@ Public Class frmExplorer_old
         dsd.Prompt = Nothing
 
         ActualRS.ws.CreateDataSource(DatasourceName, strPath, Overwrite, dsd, Nothing)
+        Return True
     End Function
 
 
     Public Function CreateDataSource(ByVal DataSourceDefinition As ReportService.DataSourceDefinition, ByVal DatasourceName As String, ByVal Overwrite As Boolean) As Boolean
         ActualRS.ws.CreateDataSource(DatasourceName, strPath, Overwrite, DataSourceDefinition, Nothing)
+        Return True
     End Function
 
     ''' <summary>
@@ -997,7 +1004,7 @@ Public Class frmExplorer_old
             exmb.ShowToolBar = True
             exmb.Symbol = Microsoft.SqlServer.MessageBox.ExceptionMessageBoxSymbol.Error
             exmb.Beep = True
-            exmb.Show(Me)
+            If failedlist.Count > 0 Then exmb.Show(Me)
 
 
         End If
@@ -1099,13 +1106,13 @@ Public Class frmExplorer_old
         Dim destP As String = DestFolder
 
         Dim objneu As New ReportService.CatalogItem
-        objneu.Path = DestFolder & "/" & itemName
+        objneu.Path = DestFolder.TrimEnd("/"c) & "/" & itemName
         objneu.Name = itemName
         ' Uses the same naming scheme as moves: "Copy of " is prefixed until IsExist finds nothing
         ' at the path.
         While IsExist(objneu, DestinationServer.ws) = True
             objneu.Name = "Copy of " & objneu.Name
-            objneu.Path = DestFolder & "/" & objneu.Name
+            objneu.Path = DestFolder.TrimEnd("/"c) & "/" & objneu.Name
         End While
 
         itemName = objneu.Name
@@ -1116,12 +1123,12 @@ Public Class frmExplorer_old
                 ' Overwrite is True, but the loop above has already picked a free name.
                 DestinationServer.ws.CreateReport(itemName, destP, True, content, Nothing)
                 ' Description and Hidden are copied after creation through SetProperties.
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
             Case RSToolKit.ReportService.ItemTypeEnum.DataSource
                 Dim content As ReportService.DataSourceDefinition = Nothing
                 content = ActualRS.ws.GetDataSourceContents(obj.Path)
                 DestinationServer.ws.CreateDataSource(itemName, destP, True, content, Nothing)
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
             Case RSToolKit.ReportService.ItemTypeEnum.Folder
                 DestinationServer.ws.CreateFolder(itemName, DestFolder, Nothing)
                 ' Avoids a double slash at the root: "/" plus "Sales" gives "/Sales", while "/A"
@@ -1144,12 +1151,12 @@ Public Class frmExplorer_old
                 Dim content As Byte() = Nothing
                 content = ActualRS.ws.GetModelDefinition(obj.Path)
                 DestinationServer.ws.CreateModel(itemName, destP, content, Nothing)
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
             Case RSToolKit.ReportService.ItemTypeEnum.Resource
                 Dim content() As Byte
                 content = ActualRS.ws.GetResourceContents(obj.Path, obj.MimeType)
                 DestinationServer.ws.CreateResource(itemName, destP, True, content, obj.MimeType, Nothing)
-                DestinationServer.ws.SetProperties(destP & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
             Case Else
                 ShowException("Unsupported Object")
         End Select
@@ -1224,8 +1231,10 @@ Public Class frmExplorer_old
         ' The drop target is the selected node because DragOver selects whichever node is under
         ' the pointer.
         Dim target As TreeNode = tree.SelectedNode
+        ' A drop on empty tree space has no target node, and nothing is moved.
+        If target Is Nothing Then Exit Sub
         Dim result As DialogResult = _
-            MessageBox.Show(String.Format("Move Folder '{0}' to '{1}'?", CType(nodeSource.Tag, ReportService.CatalogItem).Path, CType(target.Tag, ReportService.CatalogItem).Path), _
+            MessageBox.Show(String.Format("Move Folder '{0}' to '{1}'?", nodeSource.Name, target.Name), _
                             "Move Folder", _
                             MessageBoxButtons.OKCancel, _
                             MessageBoxIcon.Question, _
@@ -1252,7 +1261,7 @@ Public Class frmExplorer_old
                     OldName = nc.Path.Substring(nc.Path.LastIndexOf("/") + 1, nc.Path.Length - (nc.Path.LastIndexOf("/") + 1))
                     ' ActualRS here is the server of the drop target, because selecting that node
                     ' during DragOver ran SetActualRS.
-                    Me.ActualRS.ws.MoveItem(nc.Path, Pfad & "/" & OldName)
+                    Me.ActualRS.ws.MoveItem(nc.Path, Pfad.TrimEnd("/"c) & "/" & OldName)
                     UpdateTV()
                 Catch ex As Exception
                     ShowException("An error has occurred.", ex)

@@ -33,7 +33,7 @@ Public Class frmNewReport
             Dim f As New FileInfo(strFilename)
             ' The suggested name drops everything from the last dot, so "Sales.Q1.rdl" becomes
             ' "Sales.Q1".
-            txtReportName.Text = f.Name.Substring(0, f.Name.LastIndexOf("."))
+            txtReportName.Text = Path.GetFileNameWithoutExtension(f.Name)
         End If
     End Sub
 

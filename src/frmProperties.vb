@@ -517,31 +517,31 @@ Public Class frmProperties
             ' Set the filter of the dialog and the format
             Select Case ExportFormat
                 Case ExportEnum.CSV
-                    sfExport.Filter = "CSV-Datei (*.csv)|.csv"
+                    sfExport.Filter = "CSV-Datei (*.csv)|*.csv"
                     RenderFormat = "CSV"
                 Case ExportEnum.EXCEL
-                    sfExport.Filter = "Microsoft Excel (*.xls)|.xls"
+                    sfExport.Filter = "Microsoft Excel (*.xls)|*.xls"
                     RenderFormat = "EXCEL"
                 Case ExportEnum.HTMLOWC
-                    sfExport.Filter = "HTML Office Web Components (*.html)|.html"
+                    sfExport.Filter = "HTML Office Web Components (*.html)|*.html"
                     RenderFormat = "HTMLOWC"
                 Case ExportEnum.PDF
-                    sfExport.Filter = "Adobe Acrobat (*.pdf)|.pdf"
+                    sfExport.Filter = "Adobe Acrobat (*.pdf)|*.pdf"
                     RenderFormat = "PDF"
                 Case ExportEnum.XML
-                    sfExport.Filter = "XML-Datei (*.xml)|.xml"
+                    sfExport.Filter = "XML-Datei (*.xml)|*.xml"
                     RenderFormat = "XML"
                 Case ExportEnum.IMAGE
-                    sfExport.Filter = "Image (*.tiff)|.tiff"
+                    sfExport.Filter = "Image (*.tiff)|*.tiff"
                     RenderFormat = "IMAGE"
                 Case ExportEnum.MHTML
-                    sfExport.Filter = "Web-Archiv (*.mhtml)|.mhtml"
+                    sfExport.Filter = "Web-Archiv (*.mhtml)|*.mhtml"
                     RenderFormat = "MHTML"
                 Case ExportEnum.HTML3
-                    sfExport.Filter = "HTML 3.2 (*.html)|.html"
+                    sfExport.Filter = "HTML 3.2 (*.html)|*.html"
                     RenderFormat = "HTML3.2"
                 Case ExportEnum.HTML4
-                    sfExport.Filter = "HTML 4.0 (*.html)|.html"
+                    sfExport.Filter = "HTML 4.0 (*.html)|*.html"
                     RenderFormat = "HTML4.0"
             End Select
 
@@ -555,8 +555,9 @@ Public Class frmProperties
                 Result = RenderService.Render(RenderFormat, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                 ' Write the result into the file
                 Stream = System.IO.File.Create(sfExport.FileName)
-                Stream.Write(Result, 0, Result.Length)
-                Stream.Close()
+                Using Stream
+                    Stream.Write(Result, 0, Result.Length)
+                End Using
             End If
         Catch ex As Exception
             ' The error is shown and not rethrown, so Export carries on with the next selected

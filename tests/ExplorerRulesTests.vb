@@ -118,15 +118,23 @@ Public Class ExplorerRulesTests
     End Sub
 
     <Fact>
-    Public Sub Dragging_folder_onto_server_node_moves_it_to_root()
+    Public Sub Dragging_folder_onto_server_node_moves_it_to_root_and_onto_empty_space_moves_nothing()
         Dim root As String = Servers.Folder(A)
         Dim moved As String = Servers.Folder(A, root, "DragRoot")
         Dim e As frmExplorer = Explorer()
         Dim dragged As TreeNode = Tree(e).Nodes.Find(moved, True).Single()
+        Dim drop = Sub() Invoke(e, "tvReportServer_DragDrop", Tree(e), New DragEventArgs(New DataObject(dragged), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+        ' Over empty space DragOver leaves no node selected.
+        Tree(e).SelectedNode = Nothing
+        Using d As New Dialogs
+            drop()
+            d.Verify()
+        End Using
+        Assert.NotNull(Servers.Item(A, moved))
         Tree(e).SelectedNode = Tree(e).Nodes(0)
         Using d As New Dialogs
             d.Msg(DialogResult.OK)
-            Invoke(e, "tvReportServer_DragDrop", Tree(e), New DragEventArgs(New DataObject(dragged), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+            drop()
             d.Verify()
         End Using
         Assert.NotNull(Servers.Item(A, "/DragRoot"))

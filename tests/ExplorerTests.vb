@@ -110,6 +110,17 @@ Public Class ExplorerTests
         Assert.Equal(root, shown)
         Assert.Equal(ItemTypeEnum.Folder, Servers.Item(A, root & "/Neu").Type)
         Assert.Single(Tree(e).Nodes.Find(root & "/Neu", True))
+        ' A name that is taken is refused by the server, and the error is shown.
+        Open(e, root)
+        Using d As New Dialogs
+            d.On("frmNewFolder", Sub(f)
+                                     Member(f, "txtOrdner").Text = "Neu"
+                                     Member(f, "btnOK").PerformClick()
+                                 End Sub).Error()
+            Click(e, "OrdnerToolStripMenuItem1_Click")
+            d.Verify()
+        End Using
+        Assert.Single(A.ws.ListChildren(root, False))
     End Sub
 
     <Fact>

@@ -26,11 +26,31 @@ Public Class IndexTests
     Public Sub Second_run_finds_server_report_and_fields_instead_of_adding_them()
         Dim path As String = Servers.Report(Servers.A, Servers.Folder(Servers.A), "Ix1", Rdl("Ix1", "FoiA", "FoiB"))
         Index()
+        ' The stored time is not older than the server's (the stored text has no fractions of a second), so the
+        ' report counts as unchanged.
+        Servers.Db("UPDATE Reports SET ModifiedDate = @p0 WHERE Path = @p1", Servers.Item(Servers.A, path).ModifiedDate.AddSeconds(1).ToString, path)
         Index()
         Assert.Equal(1, Servers.Db("SELECT * FROM ReportServer WHERE URL = @p0", Servers.A.URL).Rows.Count)
         Assert.Equal(Servers.Item(Servers.A, path).ID, ReportRow(path)("ReportGUID"))
-        ' SetFields writes the fields of an unchanged report again; the column search shows them once (DISTINCT).
-        Assert.Equal({"FoiA", "FoiB"}, Columns(path).Distinct())
+        Assert.Equal({"FoiA", "FoiB"}, Columns(path).OrderBy(Function(c) c))
+    End Sub
+
+    <Fact>
+    Public Sub Database_error_on_one_report_leaves_the_next_reports_indexed()
+        Dim folder As String = Servers.Folder(Servers.A)
+        Servers.Report(Servers.A, folder, "Ix4a", Rdl("Ix4a", "Refused"))
+        Dim path As String = Servers.Report(Servers.A, folder, "Ix4b", Rdl("Ix4b", "Accepted"))
+        Servers.Db("CREATE TRIGGER RefuseField BEFORE INSERT ON Fields WHEN NEW.ColumnName = 'Refused' BEGIN SELECT RAISE(ABORT, 'refused'); END")
+        Try
+            Using d As New Dialogs
+                d.Error()
+                Call New ReindexServer(Servers.A).Start()
+                d.Verify()
+            End Using
+        Finally
+            Servers.Db("DROP TRIGGER RefuseField")
+        End Try
+        Assert.Equal({"Accepted"}, Columns(path))
     End Sub
 
     <Fact>
