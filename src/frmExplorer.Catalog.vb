@@ -27,7 +27,7 @@ Partial Public Class frmExplorer
         Export(ExportEnum.HTMLOWC)
     End Sub
 
-    Private Sub OrdnerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvOrdner.Click
+    Private Sub lvOrdner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvOrdner.Click
         CreateFolder(GetActualPath)
     End Sub
 
@@ -35,19 +35,19 @@ Partial Public Class frmExplorer
         RemoveServer()
     End Sub
 
-    Private Sub OrdnerToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvOrdner.Click
+    Private Sub tvOrdner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvOrdner.Click
         CreateFolder(GetActualPath)
     End Sub
 
-    Private Sub SymboleToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSymbole.Click
+    Private Sub lvSymbole_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSymbole.Click
         SetReportView(View.SmallIcon)
     End Sub
 
-    Private Sub ListeToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvListe.Click
+    Private Sub lvListe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvListe.Click
         SetReportView(View.List)
     End Sub
 
-    Private Sub DetailsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvDetails.Click
+    Private Sub lvDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvDetails.Click
         SetReportView(View.Details)
     End Sub
 
@@ -63,7 +63,7 @@ Partial Public Class frmExplorer
         CreateReport()
     End Sub
 
-    Private Sub SQLServerReportToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SQLServerReportToolStripMenuItem.Click
+    Private Sub SQLServerReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SQLServerReportToolStripMenuItem.Click
         CreateReport()
     End Sub
 
@@ -93,11 +93,11 @@ Partial Public Class frmExplorer
         objFrmInfo.ShowDialog()
     End Sub
 
-    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbAddServer.Click
+    Private Sub tsbAddServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbAddServer.Click
         AddServer(FormStartPosition.CenterParent)
     End Sub
 
-    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRemoveServer.Click
+    Private Sub tsbRemoveServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRemoveServer.Click
         RemoveServer()
     End Sub
 
@@ -130,7 +130,7 @@ Partial Public Class frmExplorer
 
     End Sub
 
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRefresh.Click
+    Private Sub tsbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRefresh.Click
         UpdateTV()
         UpdateLV()
         ' The indexer gets the whole server list, but it starts only if no run is in progress.
@@ -141,7 +141,7 @@ Partial Public Class frmExplorer
 
     End Sub
 
-    Private Sub EigenschaftenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvEigenschaften.Click
+    Private Sub lvEigenschaften_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvEigenschaften.Click
         Dim objFrmProperties As New frmProperties
         ' Only the first selected item is edited. The list is reloaded only when the dialog
         ' returns OK.
@@ -153,7 +153,7 @@ Partial Public Class frmExplorer
 
     End Sub
 
-    Private Sub SQLServerReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSQLRS.Click
+    Private Sub lvSQLRS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSQLRS.Click
         For Each Item As ListViewItem In lvReports.SelectedItems
             Dim objItem As CatalogItem = Item.Tag
             ExportAsRDL(objItem)

@@ -56,7 +56,7 @@ Partial Public Class frmExplorer
     End Sub
 
 
-    Private Sub SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ssmReport.Click
+    Private Sub ssmReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ssmReport.Click
         Try
         ' Empty search text leaves the list as it is, but the mode still switches to report
         ' search.
@@ -79,7 +79,7 @@ Partial Public Class frmExplorer
         ReIndex.ShowDialog()
     End Sub
 
-    Private Sub RDLIToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ssmColumns.Click
+    Private Sub ssmColumns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ssmColumns.Click
         SearchTables(txtSearch.Text)
         TabControl.SelectedTab = tpSearch
         ssmColumns.Checked = True
@@ -129,7 +129,7 @@ Partial Public Class frmExplorer
         End Select
     End Sub
 
-    Private Sub dgvSearch_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSearch.CellContentDoubleClick
+    Private Sub dgvSearch_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSearch.CellContentDoubleClick
 
     End Sub
 

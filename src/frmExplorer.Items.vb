@@ -403,7 +403,7 @@ Partial Public Class frmExplorer
         Return prop
     End Function
 
-    Private Sub EigenschaftenToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EigenschaftenToolStripMenuItem.Click
+    Private Sub EigenschaftenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EigenschaftenToolStripMenuItem.Click
         Try
 
 

@@ -80,7 +80,7 @@ Public Class frmExplorer_old
         Export(ExportEnum.HTMLOWC)
     End Sub
 
-    Private Sub OrdnerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvOrdner.Click
+    Private Sub lvOrdner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvOrdner.Click
         CreateFolder(GetActualPath)
     End Sub
 
@@ -89,19 +89,19 @@ Public Class frmExplorer_old
     End Sub
 
 
-    Private Sub OrdnerToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvOrdner.Click
+    Private Sub tvOrdner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvOrdner.Click
         CreateFolder(GetActualPath)
     End Sub
 
-    Private Sub SymboleToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSymbole.Click
+    Private Sub lvSymbole_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSymbole.Click
         SetReportView(View.SmallIcon)
     End Sub
 
-    Private Sub ListeToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvListe.Click
+    Private Sub lvListe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvListe.Click
         SetReportView(View.List)
     End Sub
 
-    Private Sub DetailsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvDetails.Click
+    Private Sub lvDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvDetails.Click
         SetReportView(View.Details)
     End Sub
 
@@ -117,7 +117,7 @@ Public Class frmExplorer_old
         CreateReport()
     End Sub
 
-    Private Sub SQLServerReportToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SQLServerReportToolStripMenuItem.Click
+    Private Sub SQLServerReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SQLServerReportToolStripMenuItem.Click
         CreateReport()
     End Sub
 
@@ -144,11 +144,11 @@ Public Class frmExplorer_old
         frm.ShowDialog()
     End Sub
 
-    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbAddServer.Click
+    Private Sub tsbAddServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbAddServer.Click
         AddServer(FormStartPosition.CenterParent)
     End Sub
 
-    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRemoveServer.Click
+    Private Sub tsbRemoveServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRemoveServer.Click
         RemoveServer()
     End Sub
 
@@ -176,7 +176,7 @@ Public Class frmExplorer_old
 
     End Sub
 
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRefresh.Click
+    Private Sub tsbRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRefresh.Click
         UpdateTV()
         UpdateLV()
     End Sub
@@ -184,7 +184,7 @@ Public Class frmExplorer_old
     ''' <summary>
     ''' Uses the first selected row. The context menu disables this entry when nothing is selected.
     ''' </summary>
-    Private Sub EigenschaftenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvEigenschaften.Click
+    Private Sub lvEigenschaften_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvEigenschaften.Click
 
         Dim frm As New frmProperties
         frm.CatalogItem = CType(Me.lvReports.SelectedItems(0).Tag, ReportService.CatalogItem)
@@ -194,7 +194,7 @@ Public Class frmExplorer_old
         End If
     End Sub
 
-    Private Sub SQLServerReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSQLRS.Click
+    Private Sub lvSQLRS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvSQLRS.Click
         For Each item As ListViewItem In Me.lvReports.SelectedItems
             Dim ci As ReportService.CatalogItem = item.Tag
             ExportAsRDL(ci)
@@ -1190,7 +1190,7 @@ Public Class frmExplorer_old
         Return prop
     End Function
 
-    Private Sub EigenschaftenToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EigenschaftenToolStripMenuItem.Click
+    Private Sub EigenschaftenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EigenschaftenToolStripMenuItem.Click
         Try
 
 

@@ -49,7 +49,7 @@ Public Class ExplorerRulesTests
         Dim e As frmExplorer = Explorer()
         Tree(e).SelectedNode = Tree(e).Nodes(0)
         Member(e, "txtSearch").Text = "Ypsilon"
-        Click(e, "SToolStripMenuItem_Click")
+        Click(e, "ssmReport_Click")
         Assert.Empty(List(e).Items)
     End Sub
 

@@ -39,7 +39,7 @@ Public Class ExplorerTests
         Dim e As frmExplorer = Explorer()
         Using d As New Dialogs
             d.On("frmAddRS", AddRS(Servers.UrlB, "alice", "secret"))
-            Click(e, "ToolStripButton2_Click")
+            Click(e, "tsbAddServer_Click")
             d.Verify()
         End Using
         Settle(e)
@@ -104,7 +104,7 @@ Public Class ExplorerTests
                                      Member(f, "txtOrdner").Text = "Neu"
                                      Member(f, "btnOK").PerformClick()
                                  End Sub)
-            Click(e, "OrdnerToolStripMenuItem1_Click")
+            Click(e, "tvOrdner_Click")
             d.Verify()
         End Using
         Assert.Equal(root, shown)
@@ -117,7 +117,7 @@ Public Class ExplorerTests
                                      Member(f, "txtOrdner").Text = "Neu"
                                      Member(f, "btnOK").PerformClick()
                                  End Sub).Error()
-            Click(e, "OrdnerToolStripMenuItem1_Click")
+            Click(e, "tvOrdner_Click")
             d.Verify()
         End Using
         Assert.Single(A.ws.ListChildren(root, False))
@@ -313,7 +313,7 @@ Public Class ExplorerTests
         [Select](e, "Def1")
         Using d As New Dialogs
             d.File(file)
-            Click(e, "SQLServerReportToolStripMenuItem_Click")
+            Click(e, "lvSQLRS_Click")
             d.Verify()
         End Using
         Assert.Equal(A.ws.GetReportDefinition(root & "/Def1"), IO.File.ReadAllBytes(file))
@@ -348,12 +348,12 @@ Public Class ExplorerTests
                                       Member(f, "cbVersteckt").Checked = True
                                       Member(f, "btnOK").PerformClick()
                                   End Sub)
-            Click(e, "EigenschaftenToolStripMenuItem_Click")
+            Click(e, "lvEigenschaften_Click")
             d.On("frmProperties", Sub(f)
                                       Member(f, "txtBeschreibung").Text = "Folder text"
                                       Member(f, "btnOK").PerformClick()
                                   End Sub)
-            Click(e, "EigenschaftenToolStripMenuItem_Click_1")
+            Click(e, "EigenschaftenToolStripMenuItem_Click")
             d.Verify()
         End Using
         Assert.Equal({root & "/P1", "No items available", "BUILTIN\Administrators", "Shop", "Year"}, shown)
@@ -376,7 +376,7 @@ Public Class ExplorerTests
                                             Next
                                             Member(f, "btnOK").PerformClick()
                                         End Sub)
-            Click(e, "EigenschaftenToolStripMenuItem_Click_1")
+            Click(e, "EigenschaftenToolStripMenuItem_Click")
             d.Verify()
         End Using
         Assert.Equal(Servers.UrlA & "/ReportService2005.asmx", values("URL"))
@@ -437,7 +437,7 @@ Public Class ExplorerTests
         Dim e As frmExplorer = Explorer()
         Open(e, root)
         Member(e, "txtSearch").Text = "zeta"
-        Click(e, "SToolStripMenuItem_Click")
+        Click(e, "ssmReport_Click")
         Assert.Equal({"Zeta report"}, Names(List(e)))
     End Sub
 
@@ -461,7 +461,7 @@ Public Class ExplorerTests
             d.Verify()
         End Using
         Member(e, "txtSearch").Text = "IdxColumn21"
-        Click(e, "RDLIToolStripMenuItem_Click")
+        Click(e, "ssmColumns_Click")
         Dim t As DataTable = Member(e, "dgvSearch").DataSource
         Assert.Equal(root & "/Idx1", t.Rows.Cast(Of DataRow).Single()("Path"))
         Assert.Same(Member(e, "tpSearch"), Member(e, "TabControl").SelectedTab)
@@ -474,7 +474,7 @@ Public Class ExplorerTests
         Open(e, root)
         Dim added As String = Servers.Folder(A, root, "Later")
         Servers.Report(A, root, "LaterReport")
-        Click(e, "ToolStripButton1_Click")
+        Click(e, "tsbRefresh_Click")
         Settle(e)
         Assert.Single(Tree(e).Nodes.Find(added, True))
         Assert.Same(Tree(e).Nodes.Find(root, True).Single(), Tree(e).SelectedNode)
