@@ -1,6 +1,5 @@
 Imports System.Windows.Forms.TreeNode
 Imports RSToolKit.ReportService
-Imports RSToolKit.Visualization
 Imports System.IO
 Imports System.Xml
 

@@ -5,7 +5,6 @@ Imports MSReportViewer2008 = Microsoft.Reporting.WinForms
 Imports System.Xml.Serialization
 Imports System.Data.SqlServerCe
 Imports System.ComponentModel
-Imports CIL = RSToolKit
 
 Partial Public Class frmExplorer
     Inherits System.Windows.Forms.Form

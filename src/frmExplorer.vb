@@ -1,6 +1,6 @@
 Imports System.Data.SqlServerCe
 Imports System.Web.Services.Protocols
-Imports Microsoft.ExceptionMessageBox
+Imports Microsoft.SqlServer.MessageBox
 Imports System.IO
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
