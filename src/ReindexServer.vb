@@ -116,7 +116,7 @@ Public Class ReindexServer
                     & "Values(@ServerID, @ReportGUID, @Path, @CreatedBy, @CreationDate, @ModifiedBy, @ModifiedDate, @ReportName)"
                 cmd.Parameters.Add(New SqlCeParameter("@ServerID", ServerID))
                 cmd.Parameters.Add(New SqlCeParameter("@Path", Report.Path.ToString))
-                cmd.Parameters.Add(New SqlCeParameter("@CreatedBy", Report.CreationBy.ToString))
+                cmd.Parameters.Add(New SqlCeParameter("@CreatedBy", Report.CreatedBy.ToString))
                 cmd.Parameters.Add(New SqlCeParameter("@CreationDate", Report.CreationDate.ToString))
                 cmd.Parameters.Add(New SqlCeParameter("@ModifiedBy", Report.ModifiedBy.ToString))
                 cmd.Parameters.Add(New SqlCeParameter("@ModifiedDate", Report.ModifiedDate.ToString))
@@ -148,7 +148,7 @@ Public Class ReindexServer
                     ' These are added to the same command, which still holds @ReportGUID.
                     cmd.Parameters.Add(New SqlCeParameter("@ServerID", ServerID))
                     cmd.Parameters.Add(New SqlCeParameter("@Path", Report.Path.ToString))
-                    cmd.Parameters.Add(New SqlCeParameter("@CreatedBy", Report.CreationBy.ToString))
+                    cmd.Parameters.Add(New SqlCeParameter("@CreatedBy", Report.CreatedBy.ToString))
                     cmd.Parameters.Add(New SqlCeParameter("@CreationDate", Report.CreationDate.ToString))
                     cmd.Parameters.Add(New SqlCeParameter("@ModifiedBy", Report.ModifiedBy.ToString))
                     cmd.Parameters.Add(New SqlCeParameter("@ModifiedDate", Report.ModifiedDate.ToString))

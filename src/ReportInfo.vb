@@ -61,7 +61,7 @@ Public Class ReportInfo
         End Get
     End Property
 
-    ReadOnly Property CreationBy() As String
+    ReadOnly Property CreatedBy() As String
         Get
             Return _CI.CreatedBy
         End Get
