@@ -368,7 +368,7 @@ Partial Public Class frmExplorer
     ''' Walks up through the parents to the root node of the branch.
     ''' </summary>
     Private Function GetMasterNode(ByVal Node As System.Windows.Forms.TreeNode) As System.Windows.Forms.TreeNode
-        Dim MasterNode As New System.Windows.Forms.TreeNode
+        Dim MasterNode As System.Windows.Forms.TreeNode
         If Not Node.Parent Is Nothing Then
             MasterNode = GetMasterNode(Node.Parent)
         Else

@@ -72,10 +72,9 @@ Partial Public Class frmExplorer
     End Sub
 
     Private Sub IndexServerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IndexServerToolStripMenuItem.Click
-        ' This local ReIndex hides the field of the same name, which the background worker uses.
-        Dim ReIndex As New frmReindex
-        ReIndex.Server = Me.ActualRS
-        ReIndex.ShowDialog()
+        Dim frm As New frmReindex
+        frm.Server = Me.ActualRS
+        frm.ShowDialog()
     End Sub
 
     Private Sub ssmColumns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ssmColumns.Click

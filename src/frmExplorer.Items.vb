@@ -144,14 +144,12 @@ Partial Public Class frmExplorer
         Dim f As New frmNewReport
         If f.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim s As Byte() = Nothing
-            Dim fname As String = Nothing
-            fname = f.ReportName
 
             Dim fs As New FileStream(f.Filename, FileMode.Open, FileAccess.Read)
             ReDim s(fs.Length - 1)
             fs.Read(s, 0, fs.Length)
             fs.Close()
-            ActualRS.ws.CreateReport(fname, Me.strPath, f.Overwrite, s, Nothing)
+            ActualRS.ws.CreateReport(f.ReportName, Me.strPath, f.Overwrite, s, Nothing)
             UpdateLV()
         End If
     End Sub
@@ -314,9 +312,7 @@ Partial Public Class frmExplorer
     ''' </summary>
     Private Sub CopyItem(ByVal DestinationServer As ReportServer, ByVal SourceObject As RSToolKit.ReportService.CatalogItem, ByVal DestFolder As String)
 
-        Dim obj As RSToolKit.ReportService.CatalogItem = SourceObject
-        Dim itemName As String = obj.Name
-        Dim destP As String = DestFolder
+        Dim itemName As String = SourceObject.Name
 
         Dim objneu As New ReportService.CatalogItem
         objneu.Path = PathCombine(DestFolder, itemName)
@@ -329,19 +325,19 @@ Partial Public Class frmExplorer
         End While
 
         itemName = objneu.Name
-        Select Case obj.Type
+        Select Case SourceObject.Type
             Case RSToolKit.ReportService.ItemTypeEnum.Report
                 Dim content() As Byte = Nothing
-                content = ActualRS.ws.GetReportDefinition(obj.Path)
+                content = ActualRS.ws.GetReportDefinition(SourceObject.Path)
                 ' Overwrite is True, but the loop above has already picked a free name.
-                DestinationServer.ws.CreateReport(itemName, destP, True, content, Nothing)
+                DestinationServer.ws.CreateReport(itemName, DestFolder, True, content, Nothing)
                 ' Description and Hidden are copied after creation through SetProperties.
-                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(PathCombine(DestFolder, itemName), GetPropsFromObject(SourceObject))
             Case RSToolKit.ReportService.ItemTypeEnum.DataSource
                 Dim content As ReportService.DataSourceDefinition = Nothing
-                content = ActualRS.ws.GetDataSourceContents(obj.Path)
-                DestinationServer.ws.CreateDataSource(itemName, destP, True, content, Nothing)
-                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
+                content = ActualRS.ws.GetDataSourceContents(SourceObject.Path)
+                DestinationServer.ws.CreateDataSource(itemName, DestFolder, True, content, Nothing)
+                DestinationServer.ws.SetProperties(PathCombine(DestFolder, itemName), GetPropsFromObject(SourceObject))
             Case RSToolKit.ReportService.ItemTypeEnum.Folder
                 DestinationServer.ws.CreateFolder(itemName, DestFolder, Nothing)
                 ' Avoids a double slash at the root: "/" plus "Sales" gives "/Sales", while "/A"
@@ -351,9 +347,9 @@ Partial Public Class frmExplorer
                 Else
                     DestFolder += "/" & itemName
                 End If
-                DestinationServer.ws.SetProperties(DestFolder, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(DestFolder, GetPropsFromObject(SourceObject))
                 ' Children are read from the source server and created under the new folder.
-                For Each o As ReportService.CatalogItem In ActualRS.GetObjectsByPath(obj.Path)
+                For Each o As ReportService.CatalogItem In ActualRS.GetObjectsByPath(SourceObject.Path)
                     CopyItem(DestinationServer, o, DestFolder)
                 Next
             Case RSToolKit.ReportService.ItemTypeEnum.LinkedReport
@@ -362,14 +358,14 @@ Partial Public Class frmExplorer
                 ShowException("Copying LinkedReports is not yet implemented.")
             Case RSToolKit.ReportService.ItemTypeEnum.Model
                 Dim content As Byte() = Nothing
-                content = ActualRS.ws.GetModelDefinition(obj.Path)
-                DestinationServer.ws.CreateModel(itemName, destP, content, Nothing)
-                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
+                content = ActualRS.ws.GetModelDefinition(SourceObject.Path)
+                DestinationServer.ws.CreateModel(itemName, DestFolder, content, Nothing)
+                DestinationServer.ws.SetProperties(PathCombine(DestFolder, itemName), GetPropsFromObject(SourceObject))
             Case RSToolKit.ReportService.ItemTypeEnum.Resource
                 Dim content() As Byte
-                content = ActualRS.ws.GetResourceContents(obj.Path, obj.MimeType)
-                DestinationServer.ws.CreateResource(itemName, destP, True, content, obj.MimeType, Nothing)
-                DestinationServer.ws.SetProperties(PathCombine(destP, itemName), GetPropsFromObject(obj))
+                content = ActualRS.ws.GetResourceContents(SourceObject.Path, SourceObject.MimeType)
+                DestinationServer.ws.CreateResource(itemName, DestFolder, True, content, SourceObject.MimeType, Nothing)
+                DestinationServer.ws.SetProperties(PathCombine(DestFolder, itemName), GetPropsFromObject(SourceObject))
             Case Else
                 ShowException("Unsupported Object")
         End Select
@@ -501,7 +497,7 @@ Partial Public Class frmExplorer
         Dim tree As TreeView = CType(sender, TreeView)
 
         ' Select the node under the mouse pointer.
-        Dim target As TreeNode = tree.GetNodeAt((CType(sender, TreeView)).PointToClient(New Point(e.X, e.Y)))
+        Dim target As TreeNode = tree.GetNodeAt(tree.PointToClient(New Point(e.X, e.Y)))
         ' Changing SelectedNode raises AfterSelect, so every node the pointer passes over becomes
         ' the current server and folder and reloads the list view. This check limits that to once
         ' per change of the node under the pointer, not once per DragOver event.

@@ -412,7 +412,7 @@ Public Class frmExplorer_old
     ''' Returns the root ancestor, whose Tag in this tree is the ReportServer.
     ''' </summary>
     Private Function GetMasterNode(ByVal Node As TreeNode) As TreeNode
-        Dim obj As New TreeNode
+        Dim obj As TreeNode
         If Not Node.Parent Is Nothing Then
             obj = GetMasterNode(Node.Parent)
         Else
@@ -532,29 +532,29 @@ Public Class frmExplorer_old
         ' columns.
         Select Case Item.Type
             Case RSToolKit.ReportService.ItemTypeEnum.DataSource
-                obj.ImageIndex = CInt(1)
+                obj.ImageIndex = 1
                 obj.SubItems.Add("DataSource")
                 obj.SubItems.Add("")
             Case RSToolKit.ReportService.ItemTypeEnum.LinkedReport
-                obj.ImageIndex = CInt(2)
+                obj.ImageIndex = 2
                 obj.SubItems.Add("Linked Report")
                 ' Size in kilobytes with two decimals in the current culture, e.g. 2560 bytes
                 ' gives "2.50 KB".
                 obj.SubItems.Add(FormatNumber((Item.Size / 1024), 2).ToString + " KB")
             Case RSToolKit.ReportService.ItemTypeEnum.Report
-                obj.ImageIndex = CInt(2)
+                obj.ImageIndex = 2
                 obj.SubItems.Add("Report")
                 obj.SubItems.Add(FormatNumber((Item.Size / 1024), 2).ToString + " KB")
             Case RSToolKit.ReportService.ItemTypeEnum.Resource
-                obj.ImageIndex = CInt(2)
+                obj.ImageIndex = 2
                 obj.SubItems.Add("Resource")
                 obj.SubItems.Add(FormatNumber((Item.Size / 1024), 2).ToString + " KB")
             Case RSToolKit.ReportService.ItemTypeEnum.Unknown
-                obj.ImageIndex = CInt(2)
+                obj.ImageIndex = 2
                 obj.SubItems.Add("Unknown")
                 obj.SubItems.Add(FormatNumber((Item.Size / 1024), 2).ToString + " KB")
             Case RSToolKit.ReportService.ItemTypeEnum.Folder
-                obj.ImageIndex = CInt(0)
+                obj.ImageIndex = 0
                 obj.SubItems.Add("Folder")
                 obj.SubItems.Add("")
         End Select
@@ -932,14 +932,12 @@ Public Class frmExplorer_old
         Dim f As New frmNewReport
         If f.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim s As Byte() = Nothing
-            Dim fname As String = Nothing
-            fname = f.ReportName
 
             Dim fs As New FileStream(f.Filename, FileMode.Open, FileAccess.Read)
             ReDim s(fs.Length - 1)
             fs.Read(s, 0, fs.Length)
             fs.Close()
-            ActualRS.ws.CreateReport(fname, Me.strPath, f.Overwrite, s, Nothing)
+            ActualRS.ws.CreateReport(f.ReportName, Me.strPath, f.Overwrite, s, Nothing)
             UpdateLV()
         End If
     End Sub
@@ -1101,9 +1099,7 @@ Public Class frmExplorer_old
     ''' </summary>
     Private Sub CopyItem(ByVal DestinationServer As ReportServer, ByVal SourceObject As RSToolKit.ReportService.CatalogItem, ByVal DestFolder As String)
 
-        Dim obj As RSToolKit.ReportService.CatalogItem = SourceObject
-        Dim itemName As String = obj.Name
-        Dim destP As String = DestFolder
+        Dim itemName As String = SourceObject.Name
 
         Dim objneu As New ReportService.CatalogItem
         objneu.Path = DestFolder.TrimEnd("/"c) & "/" & itemName
@@ -1116,19 +1112,19 @@ Public Class frmExplorer_old
         End While
 
         itemName = objneu.Name
-        Select Case obj.Type
+        Select Case SourceObject.Type
             Case RSToolKit.ReportService.ItemTypeEnum.Report
                 Dim content() As Byte = Nothing
-                content = ActualRS.ws.GetReportDefinition(obj.Path)
+                content = ActualRS.ws.GetReportDefinition(SourceObject.Path)
                 ' Overwrite is True, but the loop above has already picked a free name.
-                DestinationServer.ws.CreateReport(itemName, destP, True, content, Nothing)
+                DestinationServer.ws.CreateReport(itemName, DestFolder, True, content, Nothing)
                 ' Description and Hidden are copied after creation through SetProperties.
-                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(DestFolder.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(SourceObject))
             Case RSToolKit.ReportService.ItemTypeEnum.DataSource
                 Dim content As ReportService.DataSourceDefinition = Nothing
-                content = ActualRS.ws.GetDataSourceContents(obj.Path)
-                DestinationServer.ws.CreateDataSource(itemName, destP, True, content, Nothing)
-                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
+                content = ActualRS.ws.GetDataSourceContents(SourceObject.Path)
+                DestinationServer.ws.CreateDataSource(itemName, DestFolder, True, content, Nothing)
+                DestinationServer.ws.SetProperties(DestFolder.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(SourceObject))
             Case RSToolKit.ReportService.ItemTypeEnum.Folder
                 DestinationServer.ws.CreateFolder(itemName, DestFolder, Nothing)
                 ' Avoids a double slash at the root: "/" plus "Sales" gives "/Sales", while "/A"
@@ -1138,9 +1134,9 @@ Public Class frmExplorer_old
                 Else
                     DestFolder += "/" & itemName
                 End If
-                DestinationServer.ws.SetProperties(DestFolder, GetPropsFromObject(obj))
+                DestinationServer.ws.SetProperties(DestFolder, GetPropsFromObject(SourceObject))
                 ' Children are read from the source server and created under the new folder.
-                For Each o As ReportService.CatalogItem In ActualRS.GetObjectsByPath(obj.Path)
+                For Each o As ReportService.CatalogItem In ActualRS.GetObjectsByPath(SourceObject.Path)
                     CopyItem(DestinationServer, o, DestFolder)
                 Next
             Case RSToolKit.ReportService.ItemTypeEnum.LinkedReport
@@ -1149,14 +1145,14 @@ Public Class frmExplorer_old
                 ShowException("Copying LinkedReports is not yet implemented.")
             Case RSToolKit.ReportService.ItemTypeEnum.Model
                 Dim content As Byte() = Nothing
-                content = ActualRS.ws.GetModelDefinition(obj.Path)
-                DestinationServer.ws.CreateModel(itemName, destP, content, Nothing)
-                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
+                content = ActualRS.ws.GetModelDefinition(SourceObject.Path)
+                DestinationServer.ws.CreateModel(itemName, DestFolder, content, Nothing)
+                DestinationServer.ws.SetProperties(DestFolder.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(SourceObject))
             Case RSToolKit.ReportService.ItemTypeEnum.Resource
                 Dim content() As Byte
-                content = ActualRS.ws.GetResourceContents(obj.Path, obj.MimeType)
-                DestinationServer.ws.CreateResource(itemName, destP, True, content, obj.MimeType, Nothing)
-                DestinationServer.ws.SetProperties(destP.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(obj))
+                content = ActualRS.ws.GetResourceContents(SourceObject.Path, SourceObject.MimeType)
+                DestinationServer.ws.CreateResource(itemName, DestFolder, True, content, SourceObject.MimeType, Nothing)
+                DestinationServer.ws.SetProperties(DestFolder.TrimEnd("/"c) & "/" & itemName, GetPropsFromObject(SourceObject))
             Case Else
                 ShowException("Unsupported Object")
         End Select
@@ -1287,7 +1283,7 @@ Public Class frmExplorer_old
         Dim tree As TreeView = CType(sender, TreeView)
 
         ' Select the node under the mouse pointer.
-        Dim target As TreeNode = tree.GetNodeAt((CType(sender, TreeView)).PointToClient(New Point(e.X, e.Y)))
+        Dim target As TreeNode = tree.GetNodeAt(tree.PointToClient(New Point(e.X, e.Y)))
         ' Changing SelectedNode raises AfterSelect, so every node the pointer passes over becomes
         ' the current server and folder and reloads the list view. This check limits that to once
         ' per change of the node under the pointer, not once per DragOver event.

@@ -102,7 +102,7 @@ Public Class frmShowRDL
             'Add it to the tree control
             Me.tvRDL.Nodes.Clear()
             Me.tvRDL.Nodes.Add(New TreeNode("Report"))
-            Dim tNode As New TreeNode
+            Dim tNode As TreeNode
             ' After Clear, the "Report" node is the only root, so index 0 is always it.
             tNode = Me.tvRDL.Nodes(0)
 
