@@ -44,7 +44,7 @@ Public Class frmProperties
     ''' <param name="sender">Sender object. Raised by the system.</param>
     ''' <param name="e">Eventargs. Raised by the system.</param>
     ''' <remarks></remarks>
-    Private Sub frmEigenschaften_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmProperties_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Update the labels
         UpdateLabels()
 

@@ -2,7 +2,7 @@ Imports System.Threading
 Imports RSToolKit.ReportService
 
 ''' <summary>
-''' One test for each job of shared/JOBS.md, driven through frmExplorer's own handlers with server A registered the
+''' One test for each job of the program, driven through frmExplorer's own handlers with server A registered the
 ''' way its user does it. Each test works in a folder of its own on the stand-in server.
 ''' </summary>
 <Collection("Servers")>
@@ -12,7 +12,7 @@ Public Class ExplorerTests
     Private ReadOnly A As ReportServer = Servers.A
 
     <Fact>
-    Public Sub Job01_Start_shows_splash_then_asks_for_a_first_server_centred_on_screen()
+    Public Sub Start_shows_splash_then_asks_for_a_first_server_centred_on_screen()
         Using s As New frmSplash
             s.Show()
             Assert.Matches("^Version \d+\.\d\d$", Member(s, "Version").Text)
@@ -33,7 +33,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job02_Register_server_with_user_and_password_shows_its_folders_and_indexes_it()
+    Public Sub Register_server_with_user_and_password_shows_its_folders_and_indexes_it()
         Dim root As String = Servers.Folder(Servers.B)
         Servers.Report(Servers.B, root, "Reg")
         Dim e As frmExplorer = Explorer()
@@ -54,7 +54,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job03_Remove_selected_server()
+    Public Sub Remove_selected_server()
         Dim e As frmExplorer = Explorer()
         Tree(e).SelectedNode = Tree(e).Nodes(0)
         Click(e, "LöschenToolStripMenuItem_Click")
@@ -63,7 +63,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job04_Browse_fills_list_and_address_and_opens_folders()
+    Public Sub Browse_fills_list_and_address_and_opens_folders()
         Dim root As String = Servers.Folder(A)
         Dim inner As String = Servers.Folder(A, root, "Sub")
         Servers.Report(A, root, "Visible")
@@ -93,7 +93,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job05_New_folder_in_selected_folder()
+    Public Sub New_folder_in_selected_folder()
         Dim root As String = Servers.Folder(A)
         Dim e As frmExplorer = Explorer()
         Open(e, root)
@@ -124,7 +124,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job06_New_data_source_in_current_folder()
+    Public Sub New_data_source_in_current_folder()
         Dim root As String = Servers.Folder(A)
         Dim e As frmExplorer = Explorer()
         Open(e, root)
@@ -145,7 +145,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job07_New_report_from_rdl_file_overwrites_when_chosen()
+    Public Sub New_report_from_rdl_file_overwrites_when_chosen()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "Sales")
         Dim file As String = Temp("Sales.rdl")
@@ -168,7 +168,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job08_Upload_rdl_and_rds_files_lists_the_failed_ones()
+    Public Sub Upload_rdl_and_rds_files_lists_the_failed_ones()
         Dim root As String = Servers.Folder(A)
         Dim report As String = Temp("Up1.rdl"), source As String = Temp("Up2.rds"), other As String = Temp("Up3.txt")
         IO.File.WriteAllBytes(report, Rdl("Up"))
@@ -191,7 +191,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job09_Delete_selected_list_items_after_confirmation()
+    Public Sub Delete_selected_list_items_after_confirmation()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "Del1")
         Servers.Report(A, root, "Del2")
@@ -209,7 +209,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job10_Rename_from_tree_and_from_list()
+    Public Sub Rename_from_tree_and_from_list()
         Dim root As String = Servers.Folder(A)
         Dim old As String = Servers.Folder(A, root, "Old")
         Servers.Report(A, root, "R1")
@@ -244,7 +244,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job11_Move_list_items_to_chosen_folder()
+    Public Sub Move_list_items_to_chosen_folder()
         Dim root As String = Servers.Folder(A)
         Dim target As String = Servers.Folder(A, root, "Target")
         Servers.Report(A, root, "M1")
@@ -261,7 +261,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job12_Copy_tree_folder_recursively_to_another_server()
+    Public Sub Copy_tree_folder_recursively_to_another_server()
         Dim root As String = Servers.Folder(A)
         Dim source As String = Servers.Folder(A, root, "Src")
         Servers.Folder(A, source, "Deep")
@@ -288,7 +288,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job13_Export_report_as_PDF_to_file()
+    Public Sub Export_report_as_PDF_to_file()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "Ex1")
         Dim file As String = Temp("Ex1.pdf")
@@ -304,7 +304,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job14_Save_report_definition_to_file()
+    Public Sub Save_report_definition_to_file()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "Def1")
         Dim file As String = Temp("Def1.rdl")
@@ -320,7 +320,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job15_Snapshot_of_each_selected_report()
+    Public Sub Snapshot_of_each_selected_report()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "S1")
         Servers.Report(A, root, "S2")
@@ -333,7 +333,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job16_Item_properties_from_list_and_tree_show_and_save_values()
+    Public Sub Item_properties_from_list_and_tree_show_and_save_values()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "P1")
         Dim e As frmExplorer = Explorer()
@@ -365,7 +365,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job17_Server_properties_from_server_node()
+    Public Sub Server_properties_from_server_node()
         Dim e As frmExplorer = Explorer()
         Tree(e).SelectedNode = Tree(e).Nodes(0)
         Dim values As New Dictionary(Of String, String)
@@ -385,7 +385,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job18_Preview_shows_the_report_the_server_renders()
+    Public Sub Preview_shows_the_report_the_server_renders()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "Pre1", Rdl("Preview text"))
         Dim e As frmExplorer = Explorer()
@@ -404,7 +404,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job19_Report_definition_viewer_shows_tree_and_info_report()
+    Public Sub Report_definition_viewer_shows_tree_and_info_report()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "Rdl1", Rdl("Rdl1", "Amount"))
         Dim e As frmExplorer = Explorer()
@@ -429,7 +429,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job20_Search_reports_by_name_lists_no_folders()
+    Public Sub Search_reports_by_name_lists_no_folders()
         Dim root As String = Servers.Folder(A)
         Dim zeta As String = Servers.Folder(A, root, "Zeta")
         Servers.Report(A, zeta, "Zeta report")
@@ -442,7 +442,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job21_Index_server_then_search_indexed_columns()
+    Public Sub Index_server_then_search_indexed_columns()
         Dim e As frmExplorer = Explorer()
         Dim root As String = Servers.Folder(A)
         Servers.Report(A, root, "Idx1", Rdl("Idx1", "IdxColumn21"))
@@ -468,7 +468,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job22_Refresh_reloads_tree_and_list()
+    Public Sub Refresh_reloads_tree_and_list()
         Dim root As String = Servers.Folder(A)
         Dim e As frmExplorer = Explorer()
         Open(e, root)
@@ -482,7 +482,7 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
-    Public Sub Job23_Schema_page_info_licence_and_exit()
+    Public Sub Schema_page_info_licence_and_exit()
         Dim e As frmExplorer = Explorer()
         Tree(e).SelectedNode = Tree(e).Nodes(0)
         Dim version As String = Nothing, licence As String = Nothing, schema As String = Nothing
