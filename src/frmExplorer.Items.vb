@@ -163,23 +163,23 @@ Partial Public Class frmExplorer
             Dim failedlist As New ArrayList
             For Each filename As String In ofdUpload.FileNames
 
-                Dim owi As New System.IO.FileInfo(filename)
+                Dim objFile As New System.IO.FileInfo(filename)
                 ' Replace strips every occurrence of the extension text: "Sales.rdl" gives "Sales"
                 ' and "a.rdl.rdl" gives "a".
-                Dim strOw As String = Replace(owi.Name, owi.Extension, "")
+                Dim strName As String = Replace(objFile.Name, objFile.Extension, "")
 
-                Select Case owi.Extension
+                Select Case objFile.Extension
                     Case ".rdl"
                         Try
                             Dim s As Byte() = Nothing
-                            Dim fs As New FileStream(owi.FullName, FileMode.Open, FileAccess.Read)
+                            Dim fs As New FileStream(objFile.FullName, FileMode.Open, FileAccess.Read)
                             ReDim s(fs.Length - 1)
                             fs.Read(s, 0, fs.Length)
                             fs.Close()
                             ' An uploaded report always replaces an existing one of the same name.
-                            ActualRS.ws.CreateReport(strOw, strPath, True, s, Nothing)
+                            ActualRS.ws.CreateReport(strName, strPath, True, s, Nothing)
                         Catch ex As Exception
-                            failedlist.Add(strOw)
+                            failedlist.Add(strName)
                         End Try
                     Case ".rds" 'DataSource
                         Try
@@ -188,20 +188,20 @@ Partial Public Class frmExplorer
                             ' With no resolver, loading does not fetch external DTDs or entities
                             ' the file references.
                             xmlSourceDoc.XmlResolver = Nothing
-                            xmlSourceDoc.Load(owi.FullName)
+                            xmlSourceDoc.Load(objFile.FullName)
                             Dim dsd As New ReportService.DataSourceDefinition
                             For Each objNode As Xml.XmlNode In xmlSourceDoc.ChildNodes
                                 dsd.ConnectString = objNode.Item("ConnectionString").InnerText
                                 dsd.Extension = objNode.Item("Extension").InnerText
                             Next
-                            CreateDataSource(dsd, strOw, True)
+                            CreateDataSource(dsd, strName, True)
 
 
                         Catch ex As Exception
-                            failedlist.Add(owi.FullName)
+                            failedlist.Add(objFile.FullName)
                         End Try
                     Case Else 'Resource
-                        failedlist.Add(owi.FullName)
+                        failedlist.Add(objFile.FullName)
                 End Select
                 ' The list is refreshed after each file, not once per batch.
                 UpdateLV()
